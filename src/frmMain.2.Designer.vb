@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbReceive As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents treFolders As System.Windows.Forms.TreeView
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Private WithEvents dgvMain As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents txtMain1 As System.Windows.Forms.TextBox
+    Friend WithEvents tsbNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbRe As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmsTree As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiEmpty As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbFW As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents ファイルFToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 編集EToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 表示VToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 設定SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 環境設定EToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents アカウントの設定AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ヘルプHToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 終了XToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents バージョン情報VToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォントFToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ビュー選択VToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents アカウント設定AToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 受信設定RToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 送信設定SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 振り分けHToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbHTML As System.Windows.Forms.ToolStripButton
+    Friend WithEvents picAttach As System.Windows.Forms.PictureBox
+    Friend WithEvents フォルダ削除FToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォルダ作成CToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 削除DToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 返信RToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 転送FToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 完全に削除CToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbServer As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmsAttach As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 開くOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 保存SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveFileDialogAttach As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents lvwAttach As System.Windows.Forms.ListView
+    Friend WithEvents 新規メール作成NToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

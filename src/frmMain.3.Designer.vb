@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 返信RToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents 転送FToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents 削除DToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents 受信サーバー内を操作OToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 受信AToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 文字色の変更CToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 背景色の変更BToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 未読にするNToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 既読にするOToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tmrOpen As Timer
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ファイルを開くOToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents インデックスの再作成RToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tbsUnder1 As ToolStripStatusLabel
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents エンコードを指定して開くEToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 開くOToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents 開くOToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents tsbAddress As ToolStripButton
+    Friend WithEvents エクスプローラで開くXToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tmrReceive As Timer
+    Friend WithEvents HTML表示HToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents アドレス帳AToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator5 As ToolStripSeparator
+    Friend WithEvents ごみ箱を空にEToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 新規アカウント作成AToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As ToolStripSeparator
+    Friend WithEvents ファイル名を指定して開くFToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents OpenFileDialog1 As OpenFileDialog
+    Friend WithEvents プログラムをから開くQToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents tsbCancel As ToolStripButton
+    Friend WithEvents ヘルプの表示VToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ページ設定SToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 印刷プレビューVToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents 印刷PToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As PrintPreviewDialog
+    Friend WithEvents PrintDialog1 As PrintDialog
+    Friend WithEvents PageSetupDialog1 As PageSetupDialog
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents 検索FToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents tsbSearch As ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents 検索SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents エンコードを指定して開くEToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents エンコードを指定して開くEToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnText As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 検索SToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 切り取りTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents コピーCToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 貼り付けPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 削除DToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 文字列検索FToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents アカウント編集EToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents アカウント削除DToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents メールファイルを開くWToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 未読の更新NToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbReceive2 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents 印刷フォント設定FToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmURL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 文字コードを指定して受信CToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmMail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Tag8TToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents アドレス帳に追加AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents アドレス帳に追加BToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォルダーファイルの再構成QToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents インデックスの再作成ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 未読の更新NToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 上へUToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォルダーを下へ移動LToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddress As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents フォルダー名の変更NToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsbTest As System.Windows.Forms.ToolStripButton
+    Friend WithEvents menuNotify As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents 終了ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 開くOToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents プロパティPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents インポートIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents clmSubject As DataGridViewTextBoxColumn
+    Friend WithEvents clmSender As DataGridViewTextBoxColumn
+    Friend WithEvents clmTo As DataGridViewTextBoxColumn
+    Friend WithEvents clmReceiveDay As DataGridViewTextBoxColumn
+    Friend WithEvents clmFileName As DataGridViewTextBoxColumn
+End Class

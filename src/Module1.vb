@@ -1114,4 +1114,25 @@ Module Module1
 
     End Sub
 
+    ''' <summary>index.txt の列 (ファイル名)</summary>
+    Public Enum MAILINDEXTITLES
+        fn = 4
+    End Enum
+
+    ''' <summary>OverwriteIndex に渡す index.txt の列 (既読フラグ)</summary>
+    Public Enum CGFPLACE
+        NEW_MESSAGES = 9
+    End Enum
+
+    ''' <summary>RECEIVINGSTATUS の値: 0 待機, 1 受信中, 2 エラー停止</summary>
+    Public Enum RECEIVING_STATUS
+        Ready = 0
+    End Enum
+
+    ''' <summary>ShowMail3 の種類: 1 返信, 2 転送</summary>
+    Public Enum ShowMailType
+        Reply = 1
+        Forward = 2
+    End Enum
+
 End Module

@@ -12,9 +12,6 @@ Partial Public Class frmMain
     Private PvReceiveCode As String = ""
     Private PvNewMailAccount As String = ""
     Private PvCURRENTACCOUNT As String = ""
-    Private Declare Function SetForegroundWindow Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
-    Private Declare Function ShowWindowAsync Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal nCmdShow As Integer) As Boolean
-    Private Declare Function IsIconic Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
 
     Public Sub New()
         InitializeComponent()

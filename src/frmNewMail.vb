@@ -408,7 +408,7 @@ Public Class frmNewMail
 
             End If
 
-            Dim ci As New Globalization.CultureInfo("en-US") ' 曜日の英語表記を使いたい場合
+            Dim ci As New System.Globalization.CultureInfo("en-US") ' 曜日の英語表記を使いたい場合
 
             Dim strNow As String = Now.ToString("dd MMM yyyy HH:mm:ss", ci)
             Dim strNow2 As String

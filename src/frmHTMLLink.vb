@@ -10,9 +10,7 @@ Public Class frmHTMLLink
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
 
         LinkTag = ""
-        ' Ends ShowDialog through DialogResult rather than Hide: under Mono a dialog ended by Hide
-        ' leaves the window beneath it disabled.
-        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
 
     End Sub
 
@@ -26,7 +24,7 @@ Public Class frmHTMLLink
             LinkTag = ""
         End If
 
-        Me.DialogResult = DialogResult.OK
+        Me.Close()
 
     End Sub
 

@@ -6,9 +6,7 @@ Public Class frmPass
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         PvPassResult = False
-        ' Ends ShowDialog through DialogResult rather than Hide: under Mono a dialog ended by Hide
-        ' leaves the window beneath it disabled.
-        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -31,7 +29,7 @@ Public Class frmPass
         ' Compared ordinally, so case and width must match exactly. A wrong password also ends the
         ' dialog with False, and the caller then does not open the program.
         PvPassResult = (openPass <> "" AndAlso String.Equals(txtPass.Text, openPass, StringComparison.Ordinal))
-        Me.DialogResult = DialogResult.OK
+        Me.Close()
     End Sub
 
     ''' <summary>

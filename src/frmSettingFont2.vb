@@ -33,9 +33,7 @@ Public Class frmSettingFont2
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         PvFontName = ""
         PvFontSize = 0
-        ' Ends ShowDialog through DialogResult rather than Hide: under Mono a dialog ended by Hide
-        ' leaves the window beneath it disabled.
-        Me.DialogResult = DialogResult.Cancel
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -50,7 +48,7 @@ Public Class frmSettingFont2
         End If
         PvFontName = cmbFont.SelectedItem.ToString
         PvFontSize = sngSize
-        Me.DialogResult = DialogResult.OK
+        Me.Close()
     End Sub
 
     Public ReadOnly Property fontname() As String

@@ -127,7 +127,7 @@ Public Class frmAccountEdit
 
     Private Sub btnCancel_Click_1(sender As Object, e As EventArgs) Handles btnCancel.Click
         retAccount = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click_1(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -335,7 +335,7 @@ Public Class frmAccountEdit
 
         ' Hidden rather than closed, so the caller can still read NewAccount and NewAccountName.
         ' Validation failures exit earlier and keep the dialog open.
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

@@ -222,13 +222,13 @@ Public Class frmAccountNew
         End Try
         PvAccountName = acname
         retNewAccount = True
-        Hide()
+        Close()
 
     End Sub
 
     Private Sub btnCancel_Click_1(sender As Object, e As EventArgs) Handles btnCancel.Click
         retNewAccount = False
-        Hide()
+        Close()
     End Sub
 
     Public ReadOnly Property NewAccount() As Boolean

@@ -105,11 +105,11 @@ Public Class frmAddressEdit
     End Sub
 
     ''' <summary>
-    ''' Hide keeps the form alive for NewRow; Ret stays as it was, so it is Nothing unless OK
+    ''' Close of a modal dialog keeps the form alive for NewRow; Ret stays as it was, so it is Nothing unless OK
     ''' succeeded.
     ''' </summary>
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -157,7 +157,7 @@ Public Class frmAddressEdit
         strMemo = strMemo.Replace(",", "、")
 
         Ret = strName & "," & strAddress & "," & strMemo & "," & strGroup
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ReadOnly Property NewRow As String

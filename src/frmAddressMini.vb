@@ -134,7 +134,7 @@ Public Class frmAddressMini
                         End If
                     End If
                 Next
-                Hide()
+                Close()
             End If
 
         End If
@@ -155,7 +155,7 @@ Public Class frmAddressMini
                 End If
             Next
 
-            Hide()
+            Close()
         End If
     End Sub
 End Class

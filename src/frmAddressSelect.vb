@@ -294,9 +294,9 @@ Public Class frmAddressSelect
         wkBcc = Nothing
 
         retOKCancel = True
-        ' Hide keeps the form alive so the caller can read the properties. After Cancel, Address,
+        ' Close of a modal dialog keeps the form alive so the caller can read the properties. After Cancel, Address,
         ' Cc and Bcc stay Nothing.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     '宛先追加
@@ -359,7 +359,7 @@ Public Class frmAddressSelect
     'キャンセル
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         retOKCancel = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     'listクリック時、アドレス選択を解除

@@ -12,7 +12,7 @@ Public Class frmAlertAttach
 
     Private Sub btnNo_Click(sender As Object, e As EventArgs) Handles btnNo.Click
         PvYesNo = False
-        Hide()
+        Close()
     End Sub
 
     Private Sub btnYes_Click(sender As Object, e As EventArgs) Handles btnYes.Click
@@ -20,7 +20,7 @@ Public Class frmAlertAttach
         ' The checkbox counts only with Yes; once set, NeverShow stays True for this instance.
         If chkShow.Checked Then PvNeverShow = True
         ' Hiding keeps the form alive so the caller can still read YesNo and NeverShow.
-        Hide()
+        Close()
     End Sub
 
     Public ReadOnly Property YesNo As Boolean

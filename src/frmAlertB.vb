@@ -19,7 +19,7 @@ Public Class frmAlertB
 
     Private Sub btnNo_Click(sender As Object, e As EventArgs) Handles btnNo.Click
         PvYesNo = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnYes_Click(sender As Object, e As EventArgs) Handles btnYes.Click
@@ -28,7 +28,7 @@ Public Class frmAlertB
         If chkShow.Checked = True Then
             PvNeverShow = True
         End If
-        Me.Hide()
+        Me.Close()
     End Sub
     ''' <summary>
     ''' ユーザーの選択押下ボタン（True为Yes,False为No)

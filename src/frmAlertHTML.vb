@@ -13,7 +13,7 @@ Public Class frmAlertHTML
     ''' </summary>
     Private Sub btnNo_Click(sender As Object, e As EventArgs) Handles btnNo.Click
         PvYesNo = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnYes_Click(sender As Object, e As EventArgs) Handles btnYes.Click
@@ -23,7 +23,7 @@ Public Class frmAlertHTML
         If chkShow.Checked = True Then
             PvNeverShow = True
         End If
-        Me.Hide()
+        Me.Close()
     End Sub
     ''' <summary>
     ''' ユーザーの選択押下ボタン（True为Yes,False为No)

@@ -17,7 +17,7 @@ Public Class frmEncoding
     Private Sub frmEncoding_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '初期設定
         PvCodeH = "9999"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -28,7 +28,7 @@ Public Class frmEncoding
         '初期設定
         PvCodeH = "9999"
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -93,7 +93,7 @@ Public Class frmEncoding
             PvMIMEB = ""
         End If
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmbCode_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbCodeH.SelectedIndexChanged

@@ -14,12 +14,12 @@ Public Class frmEncodingA
 
     Private Sub frmEncodingA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PvCode = "9999"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         PvCode = "9999"
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmbCode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCode.SelectedIndexChanged
@@ -73,7 +73,7 @@ Public Class frmEncodingA
             PvMIME = ""
         End If
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 End Class

@@ -73,7 +73,7 @@ Public Class frmHTML
             If i.FontT <> "" Then
                 f.txtMain.SelectedText = "<FONT" & i.FontT & ">" & f.txtMain.SelectedText & "</FONT>"
             End If
-            ' Hide only ends ShowDialog, so the dialog is disposed here after FontT is read.
+            ' Close of a modal dialog only ends ShowDialog, so the dialog is disposed here after FontT is read.
             i.Dispose()
         End If
 

@@ -10,7 +10,7 @@ Public Class frmHTMLFont
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
 
         FontTag = ""
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
@@ -34,7 +34,7 @@ Public Class frmHTMLFont
 
         FontTag = Fa & Co & Si
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

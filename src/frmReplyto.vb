@@ -20,9 +20,9 @@ Public Class frmReplyto
     End Property
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        ' Cancel leaves Address empty, and Hide keeps the form so Address can still be read.
+        ' Cancel leaves Address empty, and Close of a modal dialog keeps the form so Address can still be read.
         PvAddress = ""
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -33,7 +33,7 @@ Public Class frmReplyto
             Return
         End If
         PvAddress = Trim(txtAddress.Text)
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub txtAddress_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtAddress.KeyPress

@@ -75,8 +75,8 @@ Public Class frmSearch
     ' プロシージャ名：キャンセルクリック
     '===================================================================================
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        ' Hide keeps the form and its choices, so the same instance can be shown again.
-        Me.Hide()
+        ' Close of a modal dialog keeps the form and its choices, so the same instance can be shown again.
+        Me.Close()
     End Sub
 
     Private Sub txtSearch_KeyDown(sender As Object, e As KeyEventArgs) Handles txtSearch.KeyDown
@@ -192,7 +192,7 @@ Public Class frmSearch
         frm2.lvwAttach.Font = frmMain.lvwAttach.Font
 
         ' The search form is hidden before the results open as a modal dialog.
-        Me.Hide()
+        Me.Close()
 
         frm2.ShowDialog()
     End Sub

@@ -16,13 +16,13 @@ Public Class frmSendRe
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         ' "-1" marks a cancel, so the caller can tell it apart from an empty prefix.
         retPrefix = "-1"
-        ' Hides instead of closing, so the caller can still read Prefix afterwards.
-        Me.Hide()
+        ' Close of a modal dialog only hides it, so the caller can still read Prefix afterwards.
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         retPrefix = txtPrefix.Text
-        Me.Hide()
+        Me.Close()
     End Sub
     Public ReadOnly Property Prefix() As String
         Get

@@ -108,7 +108,7 @@ Public Class frmSettingEnv
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         retSettinEnv = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -215,7 +215,7 @@ Public Class frmSettingEnv
         DEFAULTRECEIVECODE = defaultReceiveCharset.ToLower
 
         valList = Nothing
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnSelectAccount_Click(sender As Object, e As EventArgs) Handles btnSelectAccount.Click

@@ -55,7 +55,7 @@ Public Class frmSettingReceive
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         ' Cancel writes nothing, so receive.txt keeps its previous contents.
         retSettingReceive = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -478,7 +478,7 @@ Public Class frmSettingReceive
 
         ' The form is hidden rather than closed, so the caller can still read SettingReceive
         ' afterwards.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub chkAgain_CheckedChanged(sender As Object, e As EventArgs) Handles chkAgain.CheckedChanged

@@ -9,7 +9,7 @@ Public Class frmSettingSelectAccounts
         ' "-1" marks cancel, unlike the "" of an empty OK.
         retAccounts = "-1"
         ' Hide keeps the form so Accounts can still be read.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
@@ -20,7 +20,7 @@ Public Class frmSettingSelectAccounts
             ' Every item gets a trailing slash, e.g. "a/b/"; with nothing ticked the result is "".
             retAccounts &= i & "/"
         Next
-        Me.Hide()
+        Me.Close()
     End Sub
     'Option Strict 同時利用不可！！！！
 

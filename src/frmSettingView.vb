@@ -186,7 +186,7 @@ Public Class frmSettingView
     ''' </summary>
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         retSetView = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -406,7 +406,7 @@ Public Class frmSettingView
             MsgBox("環境ファイル(env.txt)の更新に失敗しました。" & vbCrLf & ex.Message)
             retSetView = False
         End Try
-        Me.Hide()
+        Me.Close()
     End Sub
 
     ''' <summary>

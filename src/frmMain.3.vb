@@ -367,7 +367,8 @@ Partial Public Class frmMain
                     If CreateIndex(nod.FullPath) Then
                         Continue Do
                     Else
-                        sr.Close()
+                        ' sr is Nothing when index.txt could not be opened at all (no file yet).
+                        If sr IsNot Nothing Then sr.Close()
                         sr = Nothing
                         Return False
                     End If

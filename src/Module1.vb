@@ -585,6 +585,9 @@ Module Module1
             ' Only an "=" followed by two hex digits becomes "%", so any other "=" reaches
             ' UrlDecode unchanged.
             strWork = decodeX2(strWork)
+            ' Mono's UrlDecode hands back a text that holds no "%" or "+" undecoded, so the raw ESC
+            ' of ISO-2022-JP (as Mono's SmtpClient writes it in quoted-printable) goes as "%1B".
+            strWork = strWork.Replace(Chr(27), "%1B")
             strReturn = System.Web.HttpUtility.UrlDecode(strWork, System.Text.Encoding.GetEncoding(strCharset))
             strReturn = strReturn.Replace(Chr(6), "")
         End If

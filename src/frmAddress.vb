@@ -579,7 +579,7 @@ CheckF:
                             intRow = intRow + 1
                         Case 2
                             strGroupAddress = strGroupAddress & Trim(strLine) & ","
-                            dgvAddress.Rows.Add(strGroupAddress.Split(","c))
+                            dgvAddress.Rows.Add(strGroupAddress.Split(","c).Take(dgvAddress.ColumnCount).ToArray())
                             intRow = 0
                             strGroupAddress = ""
                     End Select

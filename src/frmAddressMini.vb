@@ -23,7 +23,7 @@ Public Class frmAddressMini
                 strline = oReader.ReadLine
                 If strline <> "" Then
                     intIndex = strline.LastIndexOf(",")
-                    If intIndex > 0 Then dgvAddress.Rows.Add(Split(strline, ","))
+                    If intIndex > 0 Then dgvAddress.Rows.Add(Split(strline, ",").Take(dgvAddress.ColumnCount).ToArray())
                 End If
             Loop
             oReader.Close()

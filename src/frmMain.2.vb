@@ -592,7 +592,7 @@ Partial Public Class frmMain
             If s <> "" Then
                 ' If an entry has too few fields, a cell Value stays Nothing and ToString throws.
                 ' The caller then reports it as a new-mail display error.
-                fmNewMessage.dgvNew.Rows.Add(s.Split(","))
+                fmNewMessage.dgvNew.Rows.Add(s.Split(",").Take(fmNewMessage.dgvNew.ColumnCount).ToArray())
                 If fmNewMessage.dgvNew.Rows(fmNewMessage.dgvNew.RowCount - 1).Cells("clmSubject").Value.ToString.IndexOf("<COMMA>") > -1 Then
                     fmNewMessage.dgvNew.Rows(fmNewMessage.dgvNew.RowCount - 1).Cells("clmSubject").Value = fmNewMessage.dgvNew.Rows(fmNewMessage.dgvNew.RowCount - 1).Cells("clmSubject").Value.ToString.Replace("<COMMA>", ",")
                 End If

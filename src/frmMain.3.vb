@@ -269,7 +269,7 @@ Partial Public Class frmMain
                         ' match the grid column order. Only subject, sender and to are decoded
                         ' from "<COMMA>", so a raw comma in any other field shifts the columns
                         ' after it.
-                        Me.dgvMain.Rows.Add(Col)
+                        Me.dgvMain.Rows.Add(Col.Take(Me.dgvMain.ColumnCount).ToArray())
 
                         'カンマ変換
                         If Me.dgvMain.Rows(Me.dgvMain.RowCount - 1).Cells("clmSubject").Value.ToString.IndexOf("<COMMA>") > -1 Then

@@ -346,7 +346,7 @@ Public Class frmSearch
                         If booMain Then
                             ' Column 4 holds the mail file name, relative to the folder of this
                             ' index.
-                            srMail = New System.IO.StreamReader(strPath & "\" & strColL(4), System.Text.Encoding.GetEncoding("UTF-8"))
+                            srMail = New System.IO.StreamReader(strPath & "\" & strCol(4), System.Text.Encoding.GetEncoding("UTF-8"))
                             While srMail.Peek() >= 0
                                 ' ReadToEnd empties the stream, so this loop body runs at most
                                 ' once.

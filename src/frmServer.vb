@@ -142,7 +142,7 @@ Public Class frmServer
                 objsr = New StreamReader(strServerFile, System.Text.Encoding.GetEncoding(DEFAULTRECEIVECODE))
                 Do While (objsr.Peek() >= 0)
                     strmailboxLine = objsr.ReadLine
-                    dgvServer.Rows.Add(strmailboxLine.Split(CChar(",")))
+                    dgvServer.Rows.Add(strmailboxLine.Split(CChar(",")).Take(dgvServer.ColumnCount).ToArray())
                     'カンマをもとに戻す
                     If dgvServer.Rows(dgvServer.RowCount - 1).Cells("clmSubject").Value.ToString.IndexOf("<COMMA>") > -1 Then
                         dgvServer.Rows(dgvServer.RowCount - 1).Cells("clmSubject").Value = _
@@ -454,7 +454,7 @@ TimerStartFunc:
         Dim objNewMsg As New frmNewMessage
         For Each s As String In arrNew
             If s <> "" Then
-                objNewMsg.dgvNew.Rows.Add(s.Split(CChar(",")))
+                objNewMsg.dgvNew.Rows.Add(s.Split(CChar(",")).Take(objNewMsg.dgvNew.ColumnCount).ToArray())
                 'カンマをもとに戻す
                 If objNewMsg.dgvNew.Rows(objNewMsg.dgvNew.RowCount - 1).Cells("clmSubject").Value.ToString.IndexOf("<COMMA>") > -1 Then
                     objNewMsg.dgvNew.Rows(objNewMsg.dgvNew.RowCount - 1).Cells("clmSubject").Value = _

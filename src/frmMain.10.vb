@@ -269,7 +269,7 @@ Partial Public Class frmMain
     End Sub
 
     'インデックスを再作成する
-    Private Sub インデックスの再作成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles インデックスの再作成ToolStripMenuItem.Click
+    Private Sub インデックスの再作成ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles インデックスの再作成ToolStripMenuItem.Click, インデックスの再作成RToolStripMenuItem.Click
 
         If PvCURRENTACCOUNT = "" Then Return
         lvwAttach.Clear()   'クリア
@@ -451,6 +451,49 @@ Partial Public Class frmMain
             End If
         End If
 
+    End Sub
+
+    'フォルダーを作成する
+    Private Sub フォルダ作成CToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォルダ作成CToolStripMenuItem.Click
+
+        If treFolders.SelectedNode Is Nothing OrElse treFolders.SelectedNode.FullPath = "" Then
+            MsgBox("このフォルダーの下にはフォルダーを作成できません。")
+            Return
+        End If
+        Dim strName As String = InputBox("フォルダー名を入力してください。", "フォルダー作成")
+        If strName = "" Then Return     'キャンセル
+        ' Checked as treFolders_AfterLabelEdit checks a new name; folders.txt lines are
+        ' "path,flag", so a comma is refused too.
+        If strName.IndexOfAny(Path.GetInvalidFileNameChars()) > -1 OrElse strName.IndexOf(","c) > -1 Then
+            MsgBox("フォルダー名に使用できない文字が使われています。")
+            Return
+        ElseIf Trim(strName) = "" Then
+            MsgBox("フォルダー名を入力してください。")
+            Return
+        End If
+        Dim strNewFolder As String = ROOTPATH & treFolders.SelectedNode.FullPath & "\" & strName
+        If Directory.Exists(strNewFolder) Then
+            MsgBox("すでに同名のフォルダーが存在します。")
+            Return
+        End If
+        Try
+            Directory.CreateDirectory(strNewFolder)
+            Dim intFile As Integer = FreeFile()
+            FileOpen(intFile, strNewFolder & "\index.txt", OpenMode.Output)
+            FileClose()
+        Catch ex As Exception
+            MsgBox("フォルダーの作成に失敗しました。" & vbCrLf & ex.Message)
+            Return
+        End Try
+        treFolders.SelectedNode.Nodes.Add(strName)
+        treFolders.SelectedNode.Expand()
+        SaveFolderFile(False)   'ツリーは folders.txt から作られる
+
+    End Sub
+
+    'フォルダーを削除する
+    Private Sub フォルダ削除FToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォルダ削除FToolStripMenuItem.Click
+        DeleteFolder()
     End Sub
 
     'フォルダー名を変更する

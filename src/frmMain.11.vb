@@ -97,6 +97,27 @@ Partial Public Class frmMain
 
     End Sub
 
+    Private Sub treFolders_DragOver(sender As Object, e As DragEventArgs) Handles treFolders.DragOver
+
+        'メール(dgvMain の "string")とフォルダー(TreeNode)だけ移動できる。SelectedNode は移動元なので変えない
+
+        If e.Data.GetDataPresent(GetType(String)) OrElse e.Data.GetDataPresent(GetType(TreeNode)) Then
+            e.Effect = DragDropEffects.Move
+        Else
+            e.Effect = DragDropEffects.None
+        End If
+
+    End Sub
+
+    Private Sub treFolders_ItemDrag(sender As Object, e As ItemDragEventArgs) Handles treFolders.ItemDrag
+
+        'フォルダーのドラッグ開始。treFolders_DragDrop は SelectedNode を移動元にする
+
+        treFolders.SelectedNode = CType(e.Item, TreeNode)
+        treFolders.DoDragDrop(e.Item, DragDropEffects.Move)
+
+    End Sub
+
     Private Sub dgvMain_RowValidating(sender As Object, e As DataGridViewCellCancelEventArgs) Handles dgvMain.RowValidating
 
         If PvAfterSelect = True Then

@@ -323,6 +323,15 @@ Partial Public Class frmMain
         DeleteComplete()
     End Sub
 
+    ''' <summary>操作>削除: what the Delete key does in the list.</summary>
+    Private Sub 削除DToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 削除DToolStripMenuItem1.Click
+        If Me.treFolders.SelectedNode.FullPath = "\" + Me.PvCURRENTACCOUNT + "\" + FOLDERTRASH Then
+            If Me.dgvMain.SelectedRows.Count > 0 Then DeleteComplete()
+        Else
+            DeleteMail()
+        End If
+    End Sub
+
     Private Sub DeleteComplete()
         'アカウントが選択されていないとき
         If PvCURRENTACCOUNT = "" Then MsgBox("アカウントが選択されていません。") : Exit Sub
@@ -471,7 +480,7 @@ Partial Public Class frmMain
         AttachFileOpen(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, "", "", "")
     End Sub
 
-    Private Sub tsbServer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbServer.Click
+    Private Sub tsbServer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbServer.Click, 受信サーバー内を操作OToolStripMenuItem.Click
         'アカウントが選択されていないとき
         If PvCURRENTACCOUNT = "" Then MsgBox("アカウントが選択されていません。") : Exit Sub
         OpenServer()
@@ -564,6 +573,50 @@ Partial Public Class frmMain
         If changefile <> "" Then
             OverwriteIndex(treFolders.SelectedNode, changefile, 9, "1", PvCURRENTACCOUNT)      '既読マークの設定をインデックスに書き込み
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The inverse of 既読にする: read rows get "0", bold and the account's NewMailColor, as
+    ''' ReadIndex shows unread rows.
+    ''' </summary>
+    Private Sub 未読にするNToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 未読にするNToolStripMenuItem.Click
+        Dim cr() As String = ReadSetting(ROOTPATH & "\" & PvCURRENTACCOUNT & "\receive.txt", "NewMailColor").Split(CChar("-"))
+        Dim changefile As String = ""
+        Dim frontfont As New Font(dgvMain.Font.Name, dgvMain.Font.Size, FontStyle.Bold)
+        For Each D As DataGridViewRow In Me.dgvMain.SelectedRows
+            If dgvMain("clmNew", D.Index).Value <> "0" Then
+                dgvMain("clmNew", D.Index).Value = "0"
+                For Each DC As DataGridViewCell In D.Cells
+                    DC.Style.ForeColor = System.Drawing.Color.FromArgb(CInt(cr(0)), CInt(cr(1)), CInt(cr(2)))
+                    DC.Style.Font = frontfont
+                Next
+                changefile = changefile & dgvMain("clmFileName", D.Index).Value & ","
+            End If
+        Next
+        If changefile <> "" Then
+            OverwriteIndex(treFolders.SelectedNode, changefile, 9, "0", PvCURRENTACCOUNT)      '未読マークの設定をインデックスに書き込み
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' PreviewMail starts this with Tag = the previewed unread mail's file name. After OpenMailSec
+    ''' seconds that mail, if still listed and unread, is marked read as 既読にする does.
+    ''' </summary>
+    Private Sub tmrOpen_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrOpen.Tick
+        tmrOpen.Enabled = False
+        For Each D As DataGridViewRow In Me.dgvMain.Rows
+            If dgvMain("clmFileName", D.Index).Value = tmrOpen.Tag AndAlso dgvMain("clmNew", D.Index).Value = "0" Then
+                dgvMain("clmNew", D.Index).Value = "1"
+                Dim hColor As String = CStr(dgvMain("clmForeColor", D.Index).Value)
+                If hColor = "" Then hColor = ReadSetting(ROOTPATH & "\" & PvCURRENTACCOUNT & "\receive.txt", "OldMailColor")
+                Dim cr() As String = hColor.Split(CChar("-"))
+                For Each DC As DataGridViewCell In D.Cells
+                    DC.Style.ForeColor = System.Drawing.Color.FromArgb(CInt(cr(0)), CInt(cr(1)), CInt(cr(2)))
+                    DC.Style.Font = New Font(dgvMain.Font.Name, dgvMain.Font.Size)
+                Next
+                OverwriteIndex(treFolders.SelectedNode, tmrOpen.Tag & ",", 9, "1", PvCURRENTACCOUNT)
+            End If
+        Next
     End Sub
 
 

@@ -303,7 +303,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub 開くOToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 開くOToolStripMenuItem1.Click
+    Private Sub 開くOToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles 開くOToolStripMenuItem1.Click, 開くOToolStripMenuItem2.Click
         ShowMail3(0, dgvMain, PvCURRENTACCOUNT, "", HTML)
     End Sub
 

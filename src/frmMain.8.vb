@@ -125,7 +125,7 @@ Partial Public Class frmMain
         End If
         Receive()
     End Sub
-    Private Sub 新規メール作成NToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 新規メール作成NToolStripMenuItem.Click
+    Private Sub 新規メール作成NToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 新規メール作成NToolStripMenuItem.Click, tsbNew.Click
         CreateNewMail("")
     End Sub
 
@@ -510,7 +510,7 @@ Partial Public Class frmMain
             Me.WindowState = FormWindowState.Normal
         End If
     End Sub
-    Private Sub 終了ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 終了ToolStripMenuItem.Click
+    Private Sub 終了ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 終了ToolStripMenuItem.Click, 終了XToolStripMenuItem.Click
         Me.Close()
     End Sub
 

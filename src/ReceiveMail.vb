@@ -713,7 +713,7 @@ Public Class ReceiveMail
                                         arrData = StrConv(dm8.AttachNames.ToLower, vbNarrow).Split(" ")
                                 End Select
 
-                                boo = False
+                                boo = (strR2 = "を含まない")
                                 For Each strData In arrData
                                     Select Case strR2
                                         Case "を含む"
@@ -784,6 +784,7 @@ Public Class ReceiveMail
                                         End If
 
                                 End Select
+                                If boo2 = False Then Exit For
                             End If
 
                         Next

@@ -343,7 +343,7 @@ Partial Public Class frmMain
                             If Me.dgvMain.Rows.Count > 0 Then
                                 Me.dgvMain.Rows(Me.dgvMain.RowCount - 1).Selected = True
                                 Me.dgvMain.CurrentCell = Me.dgvMain(0, Me.dgvMain.RowCount - 1)
-                                If Me.dgvMain.Rows.Count <= 5 And PREVIEW Then PreviewMail(Nothing, Nothing, Nothing, Nothing, "", Me.dgvMain.RowCount - 1, -1, False)
+                                If Me.dgvMain.Rows.Count <= 5 And PREVIEW Then PreviewMail(Nothing, Nothing, Nothing, Nothing, HTML, "", Me.dgvMain.RowCount - 1, False)
                             End If
                         Case Else
                             If Me.dgvMain.Rows.Count > intSelected Then

@@ -340,7 +340,7 @@ Partial Public Class frmMain
                         PvAutoReceives = newAccount.Split("/"c)
                     End If
 
-                    treFolders.SelectedNode.Remove()
+                    treFolders.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = PvCURRENTACCOUNT).Remove()
 
                     ' The folder file is saved after the node is removed, so it no longer lists
                     ' the deleted account.

@@ -1717,6 +1717,7 @@ Public Class frmNewMail
             stre = Nothing
 
 
+            If PvFilePath <> "" Then
             stre = New StreamReader(PvFilePath, System.Text.Encoding.GetEncoding((DEFAULTRECEIVECODE)))
             While (stre.Peek() >= 0)
                 'まず、読み込む
@@ -1724,6 +1725,7 @@ Public Class frmNewMail
             End While
             stre.Close()
             stre = Nothing
+            End If
 
 
             Dim mo As MailOpen = New MailOpen(strAll, "", "")
@@ -1874,7 +1876,7 @@ Public Class frmNewMail
                         GC.Collect()
                     Else
 
-                        System.Diagnostics.Process.Start(item.Tag)
+                        System.Diagnostics.Process.Start(item.ToolTipText)
 
                     End If
                 Next
@@ -1973,7 +1975,7 @@ Public Class frmNewMail
                     End Try
                 Else
                     Try
-                        File.Copy(itemX.Tag, SaveFileDialogAttach.FileName, True)
+                        File.Copy(itemX.ToolTipText, SaveFileDialogAttach.FileName, True)
 
                     Catch ex As Exception
 
@@ -2198,7 +2200,7 @@ Public Class frmNewMail
                 ALERTBROWSER = False
                 WriteSettings(ENVFILE, "AlertBrowser", "0")
             End If
-
+            ste = ab.ModifiedURL
             ab.Dispose()
         End If
 

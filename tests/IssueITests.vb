@@ -1,0 +1,292 @@
+' Issue [I]: plain slips that gave a wrong result on good input. Each test goes through the
+' program's own window, menu or receive path and fails without its mend.
+'
+' Mono 6.8 on this host never reaches xdg-open from Process.Start (its shell-execute fallback
+' gives up after finding the handler), so a file is "opened" only when it is itself executable.
+' The tests therefore hand the program small shell scripts: running one creates a marker file
+' beside it, which shows what the program passed on to the shell.
+Imports System.Threading
+
+Public Class IssueITests
+
+    ''' <summary>
+    ''' Receive jobs (4): sort rules from sort.txt applied while receiving from a local dovecot.
+    ''' A rule joined with &lt;かつ&gt; fires only when every condition holds (item 1), and
+    ''' 添付ファイル を含まない matches a mail without such an attachment (item 2).
+    ''' </summary>
+    <Fact>
+    Public Sub SortRulesOnReceiveJoinWithAndAndMatchAttachmentNotContaining()
+        App.Fresh()
+        Dim plain As String = "From: a@x" & vbCrLf & "To: test@localhost" & vbCrLf & "Subject: hello" & vbCrLf &
+            "Message-ID: <m1@x>" & vbCrLf & "Content-Type: text/plain; charset=us-ascii" & vbCrLf & vbCrLf & "no marks here" & vbCrLf
+        Dim zipped As String = "From: a@x" & vbCrLf & "To: test@localhost" & vbCrLf & "Subject: zzz report" & vbCrLf &
+            "Message-ID: <m2@x>" & vbCrLf & "MIME-Version: 1.0" & vbCrLf & "Content-Type: multipart/mixed; boundary=""BB""" & vbCrLf & vbCrLf &
+            "--BB" & vbCrLf & "Content-Type: text/plain; charset=us-ascii" & vbCrLf & vbCrLf & "see attached" & vbCrLf &
+            "--BB" & vbCrLf & "Content-Type: application/zip; name=""data.zip""" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf &
+            "Content-Disposition: attachment; filename=""data.zip""" & vbCrLf & vbCrLf & "UEsFBgAAAAAAAAAAAAAAAAAAAAAAAA==" & vbCrLf & "--BB--" & vbCrLf
+        Using pop As New Pop3Server(plain, zipped)
+            RunUI(
+                Sub()
+                    Dim main = StartMain()
+                    NewAccount(main, "acc1", popPort:=pop.Port.ToString)
+                    File.WriteAllLines(Path.Combine(Root, "acc1", "sort.txt"), {
+                        "<><件名>が<zzz><を含む>時<かつ><><差出人>が<a@x><を含む>時 <文字色変更><255-0-0>",
+                        "<><添付ファイル>が<.zip><を含まない>時 <背景色変更><0-0-255>"}, Encoding.GetEncoding("Shift_JIS"))
+                    main.treFolders.SelectedNode = AccountNode(main, "acc1").Nodes(0)
+                    main.tsbReceive.PerformClick()
+                    WaitFor(Function() File.Exists(IndexPath()) AndAlso File.ReadAllLines(IndexPath()).Count(Function(l) l <> "") = 2)
+                    WaitFor(Function() RECEIVINGSTATUS = 0)
+                End Sub)
+        End Using
+        Dim rows = File.ReadAllLines(IndexPath(), Encoding.UTF8).Where(Function(l) l <> "").Select(Function(l) l.Split(","c)).ToList()
+        Dim hello = rows.Single(Function(r) r(0).Trim() = "hello")
+        Dim report = rows.Single(Function(r) r(0).Trim() = "zzz report")
+        Assert.Equal("", hello(7))              ' subject lacks zzz: the AND rule must not colour it
+        Assert.Equal("255-0-0", report(7))
+        Assert.Equal("0-0-255", hello(8))       ' no .zip attached
+        Assert.Equal("", report(8))
+    End Sub
+
+    ''' <summary>
+    ''' Preview job (8): with SelectTopRow "none", closing the search window reloads the list
+    ''' (ReadIndex with -1), which selects the last row and previews it in a short list (item 3).
+    ''' </summary>
+    <Fact>
+    Public Sub ListReloadAfterSearchPreviewsLastRow()
+        App.Fresh()
+        SetEnv("SelectTopRow", "2")
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                File.WriteAllText(Path.Combine(Root, "acc1", FOLDERRECEIVE, "m1.txt"),
+                    "From: a@x" & vbCrLf & "To: test@localhost" & vbCrLf & "Subject: hello" & vbCrLf & "Message-ID: <m1@x>" & vbCrLf &
+                    "Content-Type: text/plain; charset=us-ascii" & vbCrLf & vbCrLf & "preview body text" & vbCrLf)
+                File.WriteAllText(IndexPath(), "hello,a@x,test@localhost,2024/01/01 10:00:00,m1.txt,<m1@x>,u1,,,1,," & vbCrLf, Encoding.UTF8)
+                main.treFolders.SelectedNode = AccountNode(main, "acc1").Nodes(0)
+                Pump()
+                Assert.Equal("", main.txtMain1.Text)
+                WhenShown(Of frmSearch)(Sub(f) f.Close())
+                main.tsbSearch.PerformClick()
+                Pump()
+                Assert.Contains("preview body text", main.txtMain1.Text)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Accounts job (3): アカウント削除 with a subfolder selected removes the account's node, so
+    ''' folders.txt no longer lists it (item 6).
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteAccountFromSubfolderRemovesAccountNode()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                NewAccount(main, "acc2")
+                main.treFolders.SelectedNode = AccountNode(main, "acc1").Nodes(0)
+                Answers.Enqueue(DialogResult.Yes)
+                Answers.Enqueue(DialogResult.Yes)
+                main.アカウント削除DToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.DoesNotContain(main.treFolders.Nodes(0).Nodes.Cast(Of TreeNode), Function(n) n.Text = "acc1")
+            End Sub)
+        Assert.False(Directory.Exists(Path.Combine(Root, "acc1")))
+        Dim folders = ReadSjis("folders.txt")
+        Assert.DoesNotContain(folders, Function(l) l.StartsWith("\acc1"))
+        Assert.Contains(folders, Function(l) l.StartsWith("\acc2,"))
+    End Sub
+
+    ''' <summary>
+    ''' Attachments job (13), compose window: 開く on an attachment added from disk to a new mail
+    ''' hands that file to the shell (item 5).
+    ''' </summary>
+    <Fact>
+    Public Sub NewMailOpensAttachmentAddedFromDisk()
+        App.Fresh()
+        Dim att = OpenerScript("att1.sh")
+        RunUI(
+            Sub()
+                Dim nm = NewMailWithAttachment(att)
+                WhenShown(Of frmAlertAttach)(Sub(f) f.btnYes.PerformClick())
+                nm.開くOToolStripMenuItem.PerformClick()
+                WaitFor(Function() File.Exists(att & ".opened"), 10)
+            End Sub)
+        Assert.Empty(Boxes)
+    End Sub
+
+    ''' <summary>
+    ''' Attachments job (13), compose window: エンコードを指定して開く and 保存 on an attachment
+    ''' added from disk use that file, not the item's Tag "X" (item 4).
+    ''' </summary>
+    <Fact>
+    Public Sub NewMailOpensWithEncodingAndSavesAttachmentAddedFromDisk()
+        App.Fresh()
+        Dim att = OpenerScript("att2.sh")
+        Dim target = att & ".saved"
+        File.Delete(target)
+        RunUI(
+            Sub()
+                Dim nm = NewMailWithAttachment(att)
+                WhenShown(Of frmEncodingA)(Sub(f) f.btnOpen.PerformClick())
+                WhenShown(Of frmAlertAttach)(Sub(f) f.btnYes.PerformClick())
+                nm.エンコードを指定して開くEToolStripMenuItem.PerformClick()
+                WaitFor(Function() File.Exists(att & ".opened"), 10)
+                AnswerFileDialog(nm.SaveFileDialogAttach, target)
+                nm.保存SToolStripMenuItem.PerformClick()
+            End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal(File.ReadAllText(att), File.ReadAllText(target))
+    End Sub
+
+    ''' <summary>
+    ''' Text tools job (24), compose window: the URL menu opens the address as edited in frmAlertB
+    ''' (item 7). The edited address is an opener script so the hand-off can be seen on Mono.
+    ''' </summary>
+    <Fact>
+    Public Sub NewMailUrlMenuOpensEditedUrl()
+        App.Fresh()
+        Dim edited = OpenerScript("browser.sh")
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                main.treFolders.SelectedNode = AccountNode(main, "acc1")
+                main.新規メール作成NToolStripMenuItem.PerformClick()
+                Dim nm = Application.OpenForms.OfType(Of frmNewMail).Single()
+                nm.txtMain.Text = "see http://example.invalid/old page"
+                nm.txtMain.SelectionStart = 10
+                WhenShown(Of frmAlertB)(
+                    Sub(f)
+                        f.txtURL.Text = edited
+                        f.btnYes.PerformClick()
+                    End Sub)
+                nm.tsmURL.PerformClick()
+                WaitFor(Function() File.Exists(edited & ".opened"), 10)
+            End Sub)
+    End Sub
+
+    '----- helpers -----
+
+    Private Shared Function AccountNode(main As frmMain, name As String) As TreeNode
+        Return main.treFolders.Nodes(0).Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = name)
+    End Function
+
+    Private Shared Function IndexPath() As String
+        Return Path.Combine(Root, "acc1", FOLDERRECEIVE, "index.txt")
+    End Function
+
+    ''' <summary>Sets one Key:Value line of env.txt as the settings window would.</summary>
+    Private Shared Sub SetEnv(key As String, value As String)
+        Dim sjis = Encoding.GetEncoding("Shift_JIS")
+        Dim f = Path.Combine(Root, "env.txt")
+        File.WriteAllLines(f, File.ReadAllLines(f, sjis).Select(Function(l) If(l.StartsWith(key & ":"), key & ":" & value, l)), sjis)
+    End Sub
+
+    ''' <summary>An executable file that, when run, creates "&lt;its path&gt;.opened".</summary>
+    Private Shared Function OpenerScript(name As String) As String
+        Dim p = Path.Combine(Root, "issuei", name)
+        Directory.CreateDirectory(Path.GetDirectoryName(p))
+        File.Delete(p & ".opened")
+        File.WriteAllText(p, "#!/bin/sh" & vbLf & "touch """ & p & ".opened""" & vbLf)
+        Run("chmod", "+x " & p)
+        Return p
+    End Function
+
+    ''' <summary>
+    ''' Opens 操作>新規メール作成 for a new account and adds file through the 添付 button's file
+    ''' dialog.
+    ''' </summary>
+    Private Shared Function NewMailWithAttachment(file As String) As frmNewMail
+        Dim main = StartMain()
+        NewAccount(main, "acc1")
+        main.treFolders.SelectedNode = AccountNode(main, "acc1")
+        main.新規メール作成NToolStripMenuItem.PerformClick()
+        Dim nm = Application.OpenForms.OfType(Of frmNewMail).Single()
+        AnswerFileDialog(nm.OpenFileDialogAttach, file)
+        nm.btnAttach.PerformClick()
+        Assert.Equal(1, nm.lvwAttach.Items.Count)
+        nm.lvwAttach.Items(0).Selected = True
+        Return nm
+    End Function
+
+    ''' <summary>
+    ''' When dlg (Mono's file dialog) shows, types path into its file name box and presses its
+    ''' Open/Save button.
+    ''' </summary>
+    Private Shared Sub AnswerFileDialog(dlg As FileDialog, path As String)
+        Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick,
+            Sub()
+                Dim f = TryCast(field("form"), Form)
+                If f Is Nothing OrElse Not f.Visible Then Return
+                t.Stop()
+                CType(field("fileNameComboBox"), ComboBox).Text = path
+                CType(field("openSaveButton"), Button).PerformClick()
+            End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Sub Run(cmd As String, args As String)
+        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(cmd, args) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' dovecot POP3 (NOTES.md recipe) on a free local port, user test / pass, serving the given
+    ''' mails from one Maildir. Disposing stops it by its master's process id.
+    ''' </summary>
+    Private NotInheritable Class Pop3Server
+        Implements IDisposable
+        Public ReadOnly Port As Integer
+        Private ReadOnly PvDir As String
+
+        Public Sub New(ParamArray mails() As String)
+            PvDir = Path.Combine(Path.GetTempPath(), "issueipop" & Guid.NewGuid().ToString("N"))
+            For Each d In {"cur", "new", "tmp", "run"}
+                Directory.CreateDirectory(Path.Combine(PvDir, If(d = "run", d, "Maildir/" & d)))
+            Next
+            For i = 0 To mails.Length - 1
+                File.WriteAllText(Path.Combine(PvDir, "Maildir/new", (i + 1) & ".M" & i & "P1.test"), mails(i).Replace(vbCrLf, vbLf))
+            Next
+            Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            l.Start()
+            Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+            l.Stop()
+            File.WriteAllText(Path.Combine(PvDir, "passwd"), "test:{PLAIN}pass" & vbLf)
+            File.WriteAllText(Path.Combine(PvDir, "dovecot.conf"), String.Join(vbLf, {
+                "protocols = pop3", "listen = 127.0.0.1", "ssl = no", "disable_plaintext_auth = no",
+                "first_valid_uid = 1", "first_valid_gid = 1",
+                "base_dir = " & PvDir & "/run", "state_dir = " & PvDir & "/run", "log_path = " & PvDir & "/dovecot.log",
+                "passdb {", "driver = passwd-file", "args = " & PvDir & "/passwd", "}",
+                "userdb {", "driver = static", "args = uid=mail gid=mail home=" & PvDir, "}",
+                "mail_location = maildir:" & PvDir & "/Maildir",
+                "service pop3-login {", "inet_listener pop3 {", "port = " & Port, "}", "}",
+                "service imap-login {", "inet_listener imap {", "port = 0", "}", "}"}) & vbLf)
+            Run("chown", "-R mail:mail " & PvDir & "/Maildir")
+            Run("dovecot", "-c " & PvDir & "/dovecot.conf")
+            Dim until = Now.AddSeconds(10)
+            Do
+                Try
+                    Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
+                    End Using
+                    Exit Do
+                Catch When Now < until
+                    Thread.Sleep(100)
+                End Try
+            Loop
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Run("kill", File.ReadAllText(Path.Combine(PvDir, "run/master.pid")).Trim())
+            Thread.Sleep(500)
+            Try
+                Directory.Delete(PvDir, True)
+            Catch
+            End Try
+        End Sub
+    End Class
+End Class

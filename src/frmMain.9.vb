@@ -410,7 +410,7 @@ Partial Public Class frmMain
             Dim intRow As Integer = dgvMain.SelectedRows(0).Index
             Dim strPath As String = ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", intRow).Value
             Try
-                System.Diagnostics.Process.Start(strPath)
+                ShellProcess.Start(strPath)
             Catch ex As Exception
                 MsgBox("メールファイルを開く際にエラーが発生しました。" & vbCrLf & ex.Message)
             End Try
@@ -506,7 +506,7 @@ Partial Public Class frmMain
 
     Private Sub ヘルプの表示VToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ヘルプの表示VToolStripMenuItem.Click
         Try
-            System.Diagnostics.Process.Start(ROOTPATH & "\help.chm")
+            ShellProcess.Start(ROOTPATH & "\help.chm")
         Catch ex As Exception
             MsgBox("ヘルプを開く際にエラーが発生しました。" & vbCrLf & ex.Message)
         End Try
@@ -704,7 +704,7 @@ Partial Public Class frmMain
 
         If strURL <> "" Then
             Try
-                System.Diagnostics.Process.Start(strURL)
+                ShellProcess.Start(strURL)
             Catch ex As Exception
                 MsgBox("ブラウザを開くのに失敗しました。アドレスが正しくない可能性があります。" & vbCrLf & "アドレスを手動で修正してください。" & vbCrLf & ex.Message)
             End Try

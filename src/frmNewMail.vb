@@ -1740,10 +1740,10 @@ Public Class frmNewMail
                     If boolHTML = False Then
                         If strProgramPath = "" Then
 
-                            System.Diagnostics.Process.Start(PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0))
+                            ShellProcess.Start(PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0))
 
                         Else
-                            System.Diagnostics.Process.Start(strProgramPath, (PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0)))
+                            ShellProcess.Start(strProgramPath, (PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0)))
                         End If
                     Else
                         Dim strTmp As String = ""
@@ -1795,9 +1795,9 @@ Public Class frmNewMail
                             sw = Nothing
 
                             If strProgramPath = "" Then
-                                System.Diagnostics.Process.Start(strTmp)
+                                ShellProcess.Start(strTmp)
                             Else
-                                System.Diagnostics.Process.Start(strTmp)
+                                ShellProcess.Start(strTmp)
                             End If
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -1805,7 +1805,7 @@ Public Class frmNewMail
 
                     End If
                 Else
-                    System.Diagnostics.Process.Start(itemY.ToolTipText)
+                    ShellProcess.Start(itemY.ToolTipText)
 
 
                 End If
@@ -1865,9 +1865,9 @@ Public Class frmNewMail
 
 
                         If strProgramPath = "" Then
-                            System.Diagnostics.Process.Start(dm3.OpenAttach(item.Text, "", "", -1, 0))
+                            ShellProcess.Start(dm3.OpenAttach(item.Text, "", "", -1, 0))
                         Else
-                            System.Diagnostics.Process.Start(strProgramPath, (dm3.OpenAttach(item.Text, "", "", -1, 0)))
+                            ShellProcess.Start(strProgramPath, (dm3.OpenAttach(item.Text, "", "", -1, 0)))
                         End If
                         mo.Dispose()
                         dm3.Dispose()
@@ -1876,7 +1876,7 @@ Public Class frmNewMail
                         GC.Collect()
                     Else
 
-                        System.Diagnostics.Process.Start(item.ToolTipText)
+                        ShellProcess.Start(item.ToolTipText)
 
                     End If
                 Next
@@ -2206,7 +2206,7 @@ Public Class frmNewMail
 
 
         If ste <> "" Then
-            System.Diagnostics.Process.Start(ste)
+            ShellProcess.Start(ste)
         End If
     End Sub
 

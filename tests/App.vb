@@ -34,10 +34,35 @@ Public Module App
         For Each f As String In Directory.GetFiles(Path.Combine(Root, "seed"))
             File.Copy(f, Path.Combine(Root, Path.GetFileName(f)), True)
         Next
+        File.Delete(ShellLog)
+        If Not File.Exists(Path.Combine(Root, "fakebin", "xdg-open")) Then
+            Directory.CreateDirectory(Path.Combine(Root, "fakebin"))
+            File.WriteAllText(Path.Combine(Root, "fakebin", "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & ShellLog & """" & vbLf)
+            Diagnostics.Process.Start("chmod", "+x " & Path.Combine(Root, "fakebin", "xdg-open")).WaitForExit()
+        End If
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(Path.Combine(Root, "fakebin")) Then
+            Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "fakebin") & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
         Boxes.Clear()
         Answers.Clear()
         PvHandlers.Clear()
     End Sub
+
+    ''' <summary>Log of the stand-in xdg-open that Fresh puts first on PATH.</summary>
+    Private ReadOnly Property ShellLog As String
+        Get
+            Return Path.Combine(Root, "shell.log")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The paths and URLs the program has handed to the shell (xdg-open) since Fresh, once there
+    ''' are at least count of them.
+    ''' </summary>
+    Public Function Shelled(Optional count As Integer = 1) As String()
+        WaitFor(Function() File.Exists(ShellLog) AndAlso File.ReadAllLines(ShellLog).Length >= count, 10)
+        Return File.ReadAllLines(ShellLog)
+    End Function
 
     ''' <summary>Runs body on a new STA thread with the dialog timer, then closes every window.</summary>
     Public Sub RunUI(body As Action, Optional seconds As Integer = 120)
@@ -143,4 +168,22 @@ Public Module App
     Public Function ReadSjis(relPath As String) As String()
         Return File.ReadAllLines(Path.Combine(Root, relPath), Encoding.GetEncoding("Shift_JIS"))
     End Function
+
+    ''' <summary>
+    ''' When dlg (Mono's file dialog) shows, types path into its file name box and presses its
+    ''' Open/Save button.
+    ''' </summary>
+    Public Sub AnswerFileDialog(dlg As FileDialog, path As String)
+        Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler t.Tick,
+            Sub()
+                Dim f = TryCast(field("form"), Form)
+                If f Is Nothing OrElse Not f.Visible Then Return
+                t.Stop()
+                CType(field("fileNameComboBox"), ComboBox).Text = path
+                CType(field("openSaveButton"), Button).PerformClick()
+            End Sub
+        t.Start()
+    End Sub
 End Module

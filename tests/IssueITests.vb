@@ -1,10 +1,5 @@
 ' Issue [I]: plain slips that gave a wrong result on good input. Each test goes through the
 ' program's own window, menu or receive path and fails without its mend.
-'
-' Mono 6.8 on this host never reaches xdg-open from Process.Start (its shell-execute fallback
-' gives up after finding the handler), so a file is "opened" only when it is itself executable.
-' The tests therefore hand the program small shell scripts: running one creates a marker file
-' beside it, which shows what the program passed on to the shell.
 Imports System.Threading
 
 Public Class IssueITests
@@ -105,13 +100,13 @@ Public Class IssueITests
     <Fact>
     Public Sub NewMailOpensAttachmentAddedFromDisk()
         App.Fresh()
-        Dim att = OpenerScript("att1.sh")
+        Dim att = AttachFile("att1.txt")
         RunUI(
             Sub()
                 Dim nm = NewMailWithAttachment(att)
                 WhenShown(Of frmAlertAttach)(Sub(f) f.btnYes.PerformClick())
                 nm.開くOToolStripMenuItem.PerformClick()
-                WaitFor(Function() File.Exists(att & ".opened"), 10)
+                Assert.Equal({att}, Shelled())
             End Sub)
         Assert.Empty(Boxes)
     End Sub
@@ -123,7 +118,7 @@ Public Class IssueITests
     <Fact>
     Public Sub NewMailOpensWithEncodingAndSavesAttachmentAddedFromDisk()
         App.Fresh()
-        Dim att = OpenerScript("att2.sh")
+        Dim att = AttachFile("att2.txt")
         Dim target = att & ".saved"
         File.Delete(target)
         RunUI(
@@ -132,7 +127,7 @@ Public Class IssueITests
                 WhenShown(Of frmEncodingA)(Sub(f) f.btnOpen.PerformClick())
                 WhenShown(Of frmAlertAttach)(Sub(f) f.btnYes.PerformClick())
                 nm.エンコードを指定して開くEToolStripMenuItem.PerformClick()
-                WaitFor(Function() File.Exists(att & ".opened"), 10)
+                Assert.Equal({att}, Shelled())
                 AnswerFileDialog(nm.SaveFileDialogAttach, target)
                 nm.保存SToolStripMenuItem.PerformClick()
             End Sub)
@@ -142,12 +137,12 @@ Public Class IssueITests
 
     ''' <summary>
     ''' Text tools job (24), compose window: the URL menu opens the address as edited in frmAlertB
-    ''' (item 7). The edited address is an opener script so the hand-off can be seen on Mono.
+    ''' (item 7).
     ''' </summary>
     <Fact>
     Public Sub NewMailUrlMenuOpensEditedUrl()
         App.Fresh()
-        Dim edited = OpenerScript("browser.sh")
+        Dim edited = "http://example.invalid/new"
         RunUI(
             Sub()
                 Dim main = StartMain()
@@ -163,7 +158,7 @@ Public Class IssueITests
                         f.btnYes.PerformClick()
                     End Sub)
                 nm.tsmURL.PerformClick()
-                WaitFor(Function() File.Exists(edited & ".opened"), 10)
+                Assert.Equal({edited}, Shelled())
             End Sub)
     End Sub
 
@@ -184,13 +179,10 @@ Public Class IssueITests
         File.WriteAllLines(f, File.ReadAllLines(f, sjis).Select(Function(l) If(l.StartsWith(key & ":"), key & ":" & value, l)), sjis)
     End Sub
 
-    ''' <summary>An executable file that, when run, creates "&lt;its path&gt;.opened".</summary>
-    Private Shared Function OpenerScript(name As String) As String
+    Private Shared Function AttachFile(name As String) As String
         Dim p = Path.Combine(Root, "issuei", name)
         Directory.CreateDirectory(Path.GetDirectoryName(p))
-        File.Delete(p & ".opened")
-        File.WriteAllText(p, "#!/bin/sh" & vbLf & "touch """ & p & ".opened""" & vbLf)
-        Run("chmod", "+x " & p)
+        File.WriteAllText(p, "attached " & name)
         Return p
     End Function
 
@@ -210,24 +202,6 @@ Public Class IssueITests
         nm.lvwAttach.Items(0).Selected = True
         Return nm
     End Function
-
-    ''' <summary>
-    ''' When dlg (Mono's file dialog) shows, types path into its file name box and presses its
-    ''' Open/Save button.
-    ''' </summary>
-    Private Shared Sub AnswerFileDialog(dlg As FileDialog, path As String)
-        Dim field = Function(n As String) GetType(FileDialog).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg)
-        Dim t As New System.Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick,
-            Sub()
-                Dim f = TryCast(field("form"), Form)
-                If f Is Nothing OrElse Not f.Visible Then Return
-                t.Stop()
-                CType(field("fileNameComboBox"), ComboBox).Text = path
-                CType(field("openSaveButton"), Button).PerformClick()
-            End Sub
-        t.Start()
-    End Sub
 
     Private Shared Sub Run(cmd As String, args As String)
         Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(cmd, args) With {.UseShellExecute = False})

@@ -23,7 +23,7 @@ Public Class frmAddressMini
                 strline = oReader.ReadLine
                 If strline <> "" Then
                     intIndex = strline.LastIndexOf(",")
-                    If intIndex > 0 Then dgvAddress.Rows.Add(Split(strline, ","))
+                    If intIndex > 0 Then dgvAddress.Rows.Add(Split(strline, ",").Take(dgvAddress.ColumnCount).ToArray())
                 End If
             Loop
             oReader.Close()
@@ -134,7 +134,7 @@ Public Class frmAddressMini
                         End If
                     End If
                 Next
-                Hide()
+                Close()
             End If
 
         End If
@@ -155,7 +155,7 @@ Public Class frmAddressMini
                 End If
             Next
 
-            Hide()
+            Close()
         End If
     End Sub
 End Class

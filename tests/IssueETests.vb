@@ -28,14 +28,11 @@ Public Class IssueETests
     End Function
 
     ''' <summary>
-    ''' Starts main and makes account acc1. frmAccountNew ends its ShowDialog with Hide(); on Mono
-    ''' that skips OnFormClosed, which re-enables the forms ShowDialog disabled, so main is
-    ''' enabled again here as .NET leaves it.
+    ''' Starts main and makes account acc1.
     ''' </summary>
     Private Shared Function Start(Optional popPort As String = "110") As frmMain
         Dim main = StartMain()
         NewAccount(main, "acc1", popPort:=popPort)
-        main.Enabled = True
         Return main
     End Function
 
@@ -156,10 +153,6 @@ Public Class IssueETests
     <Fact>
     Public Sub OperateServerMenuOpensServerWindow()
         App.Fresh()
-        ' frmServer_Resize leaves the subject column a negative width (and throws) when the window
-        ' is narrower than about 520, as the seeded ServerWidth:500 is.
-        Dim def = ReadSjis("default.txt").Select(Function(l) If(l.StartsWith("ServerWidth:"), "ServerWidth:800", l))
-        IO.File.WriteAllLines(Path.Combine(Root, "default.txt"), def, Encoding.GetEncoding("Shift_JIS"))
         ' A POP3 server with an empty mailbox: +OK to everything, LIST ends at once.
         Dim pop As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
         pop.Start()

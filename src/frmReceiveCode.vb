@@ -14,14 +14,15 @@ Public Class frmReceiveCode
         Else
             PvEncoding = cmbEncoding.SelectedItem.ToString
         End If
-        ' Hidden, not closed, so the caller can still read Encoding.
-        Me.Visible = False
+        ' Closed, not hidden: under Mono a modal dialog ended by hiding leaves the main window
+        ' disabled. ShowDialog does not dispose it, so the caller can still read Encoding.
+        Me.Close()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' An empty Encoding tells the caller the dialog was cancelled.
         PvEncoding = ""
-        Me.Visible = False
+        Me.Close()
 
     End Sub
 

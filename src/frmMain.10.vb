@@ -92,7 +92,7 @@ Partial Public Class frmMain
             ' associated program.
             Dim strFileName As String = ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain.Item("clmFileName", intRow).Value
             Try
-                Process.Start(strFileName)  'ファイルを開く
+                ShellStart(strFileName)  'ファイルを開く
             Catch ex As Exception
                 MsgBox("ファイルを開けませんでした。" & vbCrLf & ex.Message)
             End Try

@@ -376,9 +376,9 @@ Partial Public Class frmMain
                     '添付ファイル
                     If Not booHTMLConv Then
                         If strProgramPath = "" Then
-                            System.Diagnostics.Process.Start(XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
+                            ShellStart(XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
                         Else
-                            System.Diagnostics.Process.Start(strProgramPath, XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
+                            ShellStart(strProgramPath, XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
                         End If
                     Else
                         'HTMLを表示します
@@ -411,9 +411,9 @@ Partial Public Class frmMain
                             writer2.Close()
                             writer2 = Nothing
                             If strProgramPath = "" Then
-                                System.Diagnostics.Process.Start(fileR)
+                                ShellStart(fileR)
                             Else
-                                System.Diagnostics.Process.Start(fileR)
+                                ShellStart(fileR)
                             End If
                         Catch ex As Exception
                             MsgBox("ファイルを開けませんでした。" & vbCrLf & ex.Message)
@@ -464,7 +464,7 @@ Partial Public Class frmMain
     Private Sub エクスプローラで開くXToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles エクスプローラで開くXToolStripMenuItem.Click
         If treFolders.SelectedNode Is Nothing Then Exit Sub
         Try
-            System.Diagnostics.Process.Start(ROOTPATH & treFolders.SelectedNode.FullPath)
+            ShellStart(ROOTPATH & treFolders.SelectedNode.FullPath)
         Catch ex As Exception
             MsgBox("エクスプローラーエラー" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly)
         End Try

@@ -410,7 +410,7 @@ Partial Public Class frmMain
             Dim intRow As Integer = dgvMain.SelectedRows(0).Index
             Dim strPath As String = ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", intRow).Value
             Try
-                System.Diagnostics.Process.Start(strPath)
+                ShellStart(strPath)
             Catch ex As Exception
                 MsgBox("メールファイルを開く際にエラーが発生しました。" & vbCrLf & ex.Message)
             End Try

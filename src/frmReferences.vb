@@ -512,7 +512,7 @@ NEXT_MAIL:
 
                 ' Process.Start opens the mail file with whatever program the shell associates
                 ' with it.
-                System.Diagnostics.Process.Start(MailFile)
+                ShellStart(MailFile)
             Catch ex As Exception
                 MsgBox("ファイルを開けませんでした。" + vbCrLf + ex.Message)
             End Try

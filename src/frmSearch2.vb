@@ -413,7 +413,7 @@ Public Class frmSearch2
                 ' is reported and the loop moves on to the next file.
                 FileName = SelectedRow.Cells("clmFileName").Value
                 Try
-                    Process.Start(FileName)
+                    ShellStart(FileName)
                 Catch ex As Exception
                     MsgBox("ファイルを開けませんでした。" & vbCrLf & ex.Message)
                 End Try

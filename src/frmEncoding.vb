@@ -17,7 +17,7 @@ Public Class frmEncoding
     Private Sub frmEncoding_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '初期設定
         PvCodeH = "9999"
-        Me.Close()
+        Me.Hide()
     End Sub
 
     ''' <summary>

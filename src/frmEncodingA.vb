@@ -14,7 +14,7 @@ Public Class frmEncodingA
 
     Private Sub frmEncodingA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PvCode = "9999"
-        Me.Close()
+        Me.Hide()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

@@ -139,6 +139,29 @@ Public Module App
         Pump()
     End Sub
 
+    Private PvMailSeq As Integer
+
+    ''' <summary>
+    ''' Puts mails (RFC 822 text) into the folder at tree path folder ("\acc1\受信") as files named
+    ''' like received ones (14-digit time and 4 digits, .txt, in the given order) and indexes them
+    ''' with the program's ファイル>インデックスの再作成 on that folder. Returns the file names.
+    ''' </summary>
+    Public Function PutMails(main As frmMain, folder As String, ParamArray mails() As String) As String()
+        Dim names As New List(Of String)
+        For Each m As String In mails
+            PvMailSeq += 1
+            names.Add("20260101090000" & (1000 + PvMailSeq).ToString & ".txt")
+            File.WriteAllText(Path.Combine(Root, folder.TrimStart("\"c).Replace("\"c, "/"c), names.Last), m, New UTF8Encoding(False))
+        Next
+        Dim walk As Func(Of TreeNode, TreeNode) = Nothing
+        walk = Function(n) If(n.FullPath = folder, n, n.Nodes.Cast(Of TreeNode).Select(walk).FirstOrDefault(Function(c) c IsNot Nothing))
+        main.treFolders.SelectedNode = walk(main.treFolders.Nodes(0))
+        Pump()
+        main.インデックスの再作成ToolStripMenuItem.PerformClick()
+        Pump()
+        Return names.ToArray()
+    End Function
+
     ''' <summary>The lines of a data file as the program reads it (Shift_JIS).</summary>
     Public Function ReadSjis(relPath As String) As String()
         Return File.ReadAllLines(Path.Combine(Root, relPath), Encoding.GetEncoding("Shift_JIS"))

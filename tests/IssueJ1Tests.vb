@@ -1,0 +1,249 @@
+' Issue J1: the mail list, folders, search and attachments, each job run from the window as a
+' user runs it.
+Public Class IssueJ1Tests
+
+    ''' <summary>What the program handed to the shell (xdg-open) or to a chosen program, one line each.</summary>
+    Private Shared ReadOnly ShellLog As String = Path.Combine(Path.GetTempPath(), "j1shell", "log")
+
+    ''' <summary>
+    ''' Process.Start of a file or folder runs xdg-open from PATH: a stand-in there writes down what
+    ''' it was given. The same script serves as the program of プログラムから開く.
+    ''' </summary>
+    Shared Sub New()
+        Dim dir As String = Path.GetDirectoryName(ShellLog)
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> " & ShellLog & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(dir, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+    End Sub
+
+    Private Shared Function Handed() As String()
+        Return If(File.Exists(ShellLog), File.ReadAllLines(ShellLog), New String() {})
+    End Function
+
+    Private Shared Function Mail(subject As String, Optional from As String = "a@example.com", Optional body As String = "body",
+                                 Optional headers As String = "", Optional attach As String = Nothing, Optional html As String = Nothing) As String
+        Dim h As String = "From: " & from & vbCrLf & "To: acc1@localhost" & vbCrLf &
+            "Subject: =?UTF-8?B?" & Convert.ToBase64String(Encoding.UTF8.GetBytes(subject)) & "?=" & vbCrLf &
+            "Date: Thu, 01 Jan 2026 09:00:00 +0900" & vbCrLf & headers & "MIME-Version: 1.0" & vbCrLf
+        Dim text As String = "Content-Type: text/plain; charset=UTF-8" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf &
+            Convert.ToBase64String(Encoding.UTF8.GetBytes(body)) & vbCrLf
+        If attach Is Nothing AndAlso html Is Nothing Then Return h & text
+        Dim parts As String = "--b1" & vbCrLf
+        If html Is Nothing Then
+            parts &= text
+        Else
+            parts &= "Content-Type: multipart/alternative; boundary=""b2""" & vbCrLf & vbCrLf & "--b2" & vbCrLf & text &
+                "--b2" & vbCrLf & "Content-Type: text/html; charset=UTF-8" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf &
+                Convert.ToBase64String(Encoding.UTF8.GetBytes(html)) & vbCrLf & "--b2--" & vbCrLf
+        End If
+        If attach IsNot Nothing Then
+            parts &= "--b1" & vbCrLf & "Content-Type: text/plain; charset=Shift_JIS; name=""" & attach & """" & vbCrLf &
+                "Content-Disposition: attachment; filename=""" & attach & """" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf &
+                Convert.ToBase64String(Encoding.GetEncoding("Shift_JIS").GetBytes("添付の中身")) & vbCrLf
+        End If
+        Return h & "Content-Type: multipart/mixed; boundary=""b1""" & vbCrLf & vbCrLf & parts & "--b1--" & vbCrLf
+    End Function
+
+    Private Shared Function Grid(f As Form) As DataGridView
+        Return CType(f.Controls.Find("dgvMain", True)(0), DataGridView)
+    End Function
+
+    Private Shared Function Node(main As frmMain, fullPath As String) As TreeNode
+        Dim walk As Func(Of TreeNode, TreeNode) = Nothing
+        walk = Function(n) If(n.FullPath = fullPath, n, n.Nodes.Cast(Of TreeNode).Select(walk).FirstOrDefault(Function(c) c IsNot Nothing))
+        Return walk(main.treFolders.Nodes(0))
+    End Function
+
+    Private Shared Function Index(folder As String) As String()()
+        Return File.ReadAllLines(Path.Combine(Root, folder.TrimStart("\"c).Replace("\"c, "/"c), "index.txt"), Encoding.UTF8) _
+            .Where(Function(l) l <> "").Select(Function(l) l.Split(","c)).ToArray()
+    End Function
+
+    ''' <summary>A mouse press on a row of a mail list (clicks 2 = double-click), as the grid receives it.</summary>
+    Private Shared Sub Click(dgv As DataGridView, row As Integer, Optional button As MouseButtons = MouseButtons.Right, Optional clicks As Integer = 1)
+        Dim r As Drawing.Rectangle = dgv.GetCellDisplayRectangle(0, row, False)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(dgv, {New MouseEventArgs(button, clicks, r.X + 5, r.Y + r.Height \ 2, 0)})
+        Pump()
+    End Sub
+
+    Private Shared Sub Press(c As Control, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(c, {New KeyEventArgs(key)})
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next file or colour dialog (a CommonDialog, shown by Mono in a DialogForm): for a
+    ''' file dialog the name is typed and 開く/保存 pressed, for a colour dialog the colour is chosen
+    ''' and OK pressed.
+    ''' </summary>
+    Private Shared Sub AnswerDialog(answer As Object)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick,
+            Sub()
+                Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "DialogForm")
+                If f Is Nothing Then Return
+                t.Stop()
+                Dim owner As Object = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+                Dim field = Function(name As String) owner.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.FlattenHierarchy)
+                If TypeOf owner Is ColorDialog Then
+                    CType(owner, ColorDialog).Color = CType(answer, Drawing.Color)
+                    CType(field("okButton").GetValue(owner), Button).PerformClick()
+                Else
+                    CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), ComboBox).Text = CStr(answer)
+                    CType(GetType(FileDialog).GetField("openSaveButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), Button).PerformClick()
+                End If
+            End Sub
+        t.Start()
+    End Sub
+
+    <Fact>
+    Public Sub PreviewShowsBodyAttachmentsAndHtmlAndMarksReadAndColours()
+        App.Fresh()
+        Dim names As String() = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                names = PutMails(main, "\acc1\受信", Mail("plain", body:="一通目の本文"),
+                                 Mail("html", body:="テキスト版", attach:="note.txt", html:="<p>HTML版</p>"))
+                Dim dgv = Grid(main)
+                Click(dgv, 0)
+                Assert.Equal("一通目の本文", main.txtMain1.Text.Trim())
+                Press(dgv, Keys.Down)
+                Assert.Equal("テキスト版", main.txtMain1.Text.Trim())
+                Assert.Contains(main.lvwAttach.Items.Cast(Of ListViewItem), Function(i) i.Text.StartsWith("note.txt"))
+                ' HTML mode: the alert is accepted and the HTML part goes to the preview.
+                WhenShown(Of frmAlertHTML)(Sub(f) f.btnYes.PerformClick())
+                main.tsbHTML.PerformClick()
+                Pump()
+                Dim src As Uri = main.webMain1.Source
+                Assert.EndsWith("temp.html", src.LocalPath)
+                Assert.Contains("HTML版", File.ReadAllText(src.LocalPath))
+                ' Read mark and colours reach the list and index.txt.
+                main.既読にするOToolStripMenuItem.PerformClick()
+                AnswerDialog(Drawing.Color.FromArgb(0, 128, 255))
+                main.文字色の変更CToolStripMenuItem.PerformClick()
+                AnswerDialog(Drawing.Color.FromArgb(255, 255, 0))
+                main.背景色の変更BToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.Equal("1", CStr(dgv.Rows(1).Cells("clmNew").Value))
+                Assert.Equal(Drawing.Color.FromArgb(255, 255, 0).ToArgb, dgv.Rows(1).Cells(0).Style.BackColor.ToArgb)
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim line = Index("\acc1\受信").Single(Function(l) l(4) = names(1))
+        Assert.Equal({"0-128-255", "255-255-0", "1"}, {line(7), line(8), line(9)})
+        Assert.Equal("0", Index("\acc1\受信").Single(Function(l) l(4) = names(0))(9))
+    End Sub
+
+    Private Shared Function Opened() As frmNewMail()
+        Return Application.OpenForms.OfType(Of frmNewMail).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub MailOpensByDoubleClickMenuEncodingFileNameAndAsFile()
+        App.Fresh()
+        File.Delete(ShellLog)
+        Dim names As String() = Nothing
+        Dim outside As String = Path.Combine(Path.GetTempPath(), "j1outside.txt")
+        File.WriteAllText(outside, Mail("外のメール", body:="外の本文"))
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                ' The third mail's body is Shift_JIS labelled as UTF-8: only the chosen encoding reads it.
+                names = PutMails(main, "\acc1\受信", Mail("一通目", body:="本文1"), Mail("二通目", body:="本文2"),
+                    Mail("三通目").Replace(Convert.ToBase64String(Encoding.UTF8.GetBytes("body")), Convert.ToBase64String(Encoding.GetEncoding("Shift_JIS").GetBytes("シフトJIS本文"))))
+                Dim dgv = Grid(main)
+                Click(dgv, 0)
+                Click(dgv, 0, MouseButtons.Left, 2)
+                Assert.Equal({"一通目"}, Opened().Select(Function(f) f.txtSubject.Text))
+                Assert.Contains("本文1", Opened()(0).txtMain.Text)
+                Click(dgv, 1)
+                main.開くOToolStripMenuItem1.PerformClick()
+                Pump()
+                Assert.Contains("本文2", Opened().Single(Function(f) f.txtSubject.Text = "二通目").txtMain.Text)
+                Click(dgv, 2)
+                WhenShown(Of frmEncoding)(
+                    Sub(f)
+                        f.cmbCodeB.SelectedItem = "Shift_JIS"
+                        f.btnOpen.PerformClick()
+                    End Sub)
+                main.エンコードを指定して開くEToolStripMenuItem1.PerformClick()
+                Pump()
+                Assert.Contains("シフトJIS本文", Opened().Single(Function(f) f.txtSubject.Text = "三通目").txtMain.Text)
+                AnswerDialog(outside)
+                main.ファイル名を指定して開くFToolStripMenuItem.PerformClick()
+                Pump()
+                Dim fromFile = Opened().Single(Function(f) f.Text = "j1outside.txt")
+                Assert.Equal("外のメール", fromFile.txtSubject.Text)
+                Assert.Contains("外の本文", fromFile.txtMain.Text)
+                main.メールファイルを開くWToolStripMenuItem.PerformClick()
+                WaitFor(Function() Handed().Length = 1)
+            End Sub)
+        Assert.Empty(Boxes)
+        ' Opened mails count as read; the mail file itself goes to the shell.
+        Assert.All(Index("\acc1\受信"), Sub(l) Assert.Equal("1", l(9)))
+        Assert.Equal({Path.Combine(Root, "acc1", "受信", names(2))}, Handed())
+    End Sub
+
+    ''' <summary>Selects the attachment whose list text starts with name.</summary>
+    Private Shared Sub SelectAttach(lvw As ListView, name As String)
+        lvw.SelectedItems.Clear()
+        lvw.Items.Cast(Of ListViewItem).First(Function(i) i.Text.StartsWith(name)).Selected = True
+    End Sub
+
+    <Fact>
+    Public Sub AttachmentsOpenAfterAlertWithEncodingWithProgramAndSave()
+        App.Fresh()
+        File.Delete(ShellLog)
+        Dim saved As String = Path.Combine(Path.GetTempPath(), "j1saved.txt")
+        File.Delete(saved)
+        ' qp.txt claims 8bit but is quoted-printable UTF-8: only the chosen encoding decodes it.
+        Dim qp As String = "--b1" & vbCrLf & "Content-Type: text/plain; name=""qp.txt""" & vbCrLf & "Content-Disposition: attachment; filename=""qp.txt""" & vbCrLf &
+            "Content-Transfer-Encoding: 8bit" & vbCrLf & vbCrLf & "=E6=97=A5=E6=9C=AC" & vbCrLf & "--b1--"
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMails(main, "\acc1\受信", Mail("添付", attach:="note.txt").Replace("--b1--", qp))
+                Click(Grid(main), 0)
+                SelectAttach(main.lvwAttach, "note.txt")
+                ' The alert comes first; "don't show again" is kept in env.txt.
+                WhenShown(Of frmAlertAttach)(
+                    Sub(f)
+                        f.chkShow.Checked = True
+                        f.btnYes.PerformClick()
+                    End Sub)
+                main.開くOToolStripMenuItem.PerformClick()
+                WaitFor(Function() Handed().Length = 1)
+                SelectAttach(main.lvwAttach, "qp.txt")
+                WhenShown(Of frmEncodingA)(
+                    Sub(f)
+                        f.cmbCode.SelectedItem = "UTF-8"
+                        f.cmbMIME.SelectedItem = "Quoted-Printable"
+                        f.btnOpen.PerformClick()
+                    End Sub)
+                main.エンコードを指定して開くEToolStripMenuItem2.PerformClick()
+                WaitFor(Function() Handed().Length = 2)
+                ' The chosen program (here the same recording script) is given the decoded file.
+                SelectAttach(main.lvwAttach, "note.txt")
+                AnswerDialog(Path.Combine(Path.GetDirectoryName(ShellLog), "xdg-open"))
+                main.プログラムをから開くQToolStripMenuItem.PerformClick()
+                WaitFor(Function() Handed().Length = 3)
+                AnswerDialog(saved)
+                main.保存SToolStripMenuItem.PerformClick()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim h = Handed()
+        Assert.Equal("note.txt", Path.GetFileName(h(0)))
+        Assert.Equal("添付の中身", File.ReadAllText(h(0), Encoding.GetEncoding("Shift_JIS")))
+        Assert.Equal("日本", File.ReadAllText(h(1), Encoding.UTF8).Trim())
+        Assert.Equal(h(0), h(2))
+        Assert.Equal("添付の中身", File.ReadAllText(saved, Encoding.GetEncoding("Shift_JIS")))
+        Assert.Contains("AlertOpenAttach:0", ReadSjis("env.txt"))
+    End Sub
+End Class

@@ -1717,6 +1717,7 @@ Public Class frmNewMail
             stre = Nothing
 
 
+            If PvFilePath <> "" Then
             stre = New StreamReader(PvFilePath, System.Text.Encoding.GetEncoding((DEFAULTRECEIVECODE)))
             While (stre.Peek() >= 0)
                 'まず、読み込む
@@ -1724,6 +1725,7 @@ Public Class frmNewMail
             End While
             stre.Close()
             stre = Nothing
+            End If
 
 
             Dim mo As MailOpen = New MailOpen(strAll, "", "")
@@ -1738,10 +1740,10 @@ Public Class frmNewMail
                     If boolHTML = False Then
                         If strProgramPath = "" Then
 
-                            System.Diagnostics.Process.Start(PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0))
+                            ShellProcess.Start(PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0))
 
                         Else
-                            System.Diagnostics.Process.Start(strProgramPath, (PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0)))
+                            ShellProcess.Start(strProgramPath, (PvDM.OpenAttach(strUrm2, "", PvFileName, itemY.Index, 0)))
                         End If
                     Else
                         Dim strTmp As String = ""
@@ -1793,9 +1795,9 @@ Public Class frmNewMail
                             sw = Nothing
 
                             If strProgramPath = "" Then
-                                System.Diagnostics.Process.Start(strTmp)
+                                ShellProcess.Start(strTmp)
                             Else
-                                System.Diagnostics.Process.Start(strTmp)
+                                ShellProcess.Start(strTmp)
                             End If
                         Catch ex As Exception
                             MsgBox(ex.Message)
@@ -1803,7 +1805,7 @@ Public Class frmNewMail
 
                     End If
                 Else
-                    System.Diagnostics.Process.Start(itemY.ToolTipText)
+                    ShellProcess.Start(itemY.ToolTipText)
 
 
                 End If
@@ -1863,9 +1865,9 @@ Public Class frmNewMail
 
 
                         If strProgramPath = "" Then
-                            System.Diagnostics.Process.Start(dm3.OpenAttach(item.Text, "", "", -1, 0))
+                            ShellProcess.Start(dm3.OpenAttach(item.Text, "", "", -1, 0))
                         Else
-                            System.Diagnostics.Process.Start(strProgramPath, (dm3.OpenAttach(item.Text, "", "", -1, 0)))
+                            ShellProcess.Start(strProgramPath, (dm3.OpenAttach(item.Text, "", "", -1, 0)))
                         End If
                         mo.Dispose()
                         dm3.Dispose()
@@ -1874,7 +1876,7 @@ Public Class frmNewMail
                         GC.Collect()
                     Else
 
-                        System.Diagnostics.Process.Start(item.Tag)
+                        ShellProcess.Start(item.ToolTipText)
 
                     End If
                 Next
@@ -1973,7 +1975,7 @@ Public Class frmNewMail
                     End Try
                 Else
                     Try
-                        File.Copy(itemX.Tag, SaveFileDialogAttach.FileName, True)
+                        File.Copy(itemX.ToolTipText, SaveFileDialogAttach.FileName, True)
 
                     Catch ex As Exception
 
@@ -2198,13 +2200,13 @@ Public Class frmNewMail
                 ALERTBROWSER = False
                 WriteSettings(ENVFILE, "AlertBrowser", "0")
             End If
-
+            ste = ab.ModifiedURL
             ab.Dispose()
         End If
 
 
         If ste <> "" Then
-            System.Diagnostics.Process.Start(ste)
+            ShellProcess.Start(ste)
         End If
     End Sub
 

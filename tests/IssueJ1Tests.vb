@@ -2,25 +2,6 @@
 ' user runs it.
 Public Class IssueJ1Tests
 
-    ''' <summary>What the program handed to the shell (xdg-open) or to a chosen program, one line each.</summary>
-    Private Shared ReadOnly ShellLog As String = Path.Combine(Path.GetTempPath(), "j1shell", "log")
-
-    ''' <summary>
-    ''' Process.Start of a file or folder runs xdg-open from PATH: a stand-in there writes down what
-    ''' it was given. The same script serves as the program of プログラムから開く.
-    ''' </summary>
-    Shared Sub New()
-        Dim dir As String = Path.GetDirectoryName(ShellLog)
-        Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" >> " & ShellLog & vbLf)
-        Diagnostics.Process.Start("chmod", "+x " & Path.Combine(dir, "xdg-open")).WaitForExit()
-        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
-    End Sub
-
-    Private Shared Function Handed() As String()
-        Return If(File.Exists(ShellLog), File.ReadAllLines(ShellLog), New String() {})
-    End Function
-
     Private Shared Function Mail(subject As String, Optional from As String = "a@example.com", Optional body As String = "body",
                                  Optional headers As String = "", Optional attach As String = Nothing, Optional html As String = Nothing) As String
         Dim h As String = "From: " & from & vbCrLf & "To: acc1@localhost" & vbCrLf &
@@ -74,27 +55,17 @@ Public Class IssueJ1Tests
         Pump()
     End Sub
 
-    ''' <summary>
-    ''' Answers the next file or colour dialog (a CommonDialog, shown by Mono in a DialogForm): for a
-    ''' file dialog the name is typed and 開く/保存 pressed, for a colour dialog the colour is chosen
-    ''' and OK pressed.
-    ''' </summary>
-    Private Shared Sub AnswerDialog(answer As Object)
+    ''' <summary>Answers the next colour dialog (Mono shows it in a DialogForm): the colour is chosen and OK pressed.</summary>
+    Private Shared Sub AnswerColour(answer As Drawing.Color)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick,
             Sub()
                 Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType.Name = "DialogForm")
                 If f Is Nothing Then Return
                 t.Stop()
-                Dim owner As Object = f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-                Dim field = Function(name As String) owner.GetType.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.FlattenHierarchy)
-                If TypeOf owner Is ColorDialog Then
-                    CType(owner, ColorDialog).Color = CType(answer, Drawing.Color)
-                    CType(field("okButton").GetValue(owner), Button).PerformClick()
-                Else
-                    CType(GetType(FileDialog).GetField("fileNameComboBox", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), ComboBox).Text = CStr(answer)
-                    CType(GetType(FileDialog).GetField("openSaveButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), Button).PerformClick()
-                End If
+                Dim cd = CType(f.GetType.GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), ColorDialog)
+                cd.Color = answer
+                CType(GetType(ColorDialog).GetField("okButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(cd), Button).PerformClick()
             End Sub
         t.Start()
     End Sub
@@ -124,9 +95,9 @@ Public Class IssueJ1Tests
                 Assert.Contains("HTML版", File.ReadAllText(src.LocalPath))
                 ' Read mark and colours reach the list and index.txt.
                 main.既読にするOToolStripMenuItem.PerformClick()
-                AnswerDialog(Drawing.Color.FromArgb(0, 128, 255))
+                AnswerColour(Drawing.Color.FromArgb(0, 128, 255))
                 main.文字色の変更CToolStripMenuItem.PerformClick()
-                AnswerDialog(Drawing.Color.FromArgb(255, 255, 0))
+                AnswerColour(Drawing.Color.FromArgb(255, 255, 0))
                 main.背景色の変更BToolStripMenuItem.PerformClick()
                 Pump()
                 Assert.Equal("1", CStr(dgv.Rows(1).Cells("clmNew").Value))
@@ -145,7 +116,6 @@ Public Class IssueJ1Tests
     <Fact>
     Public Sub MailOpensByDoubleClickMenuEncodingFileNameAndAsFile()
         App.Fresh()
-        File.Delete(ShellLog)
         Dim names As String() = Nothing
         Dim outside As String = Path.Combine(Path.GetTempPath(), "j1outside.txt")
         File.WriteAllText(outside, Mail("外のメール", body:="外の本文"))
@@ -174,19 +144,18 @@ Public Class IssueJ1Tests
                 main.エンコードを指定して開くEToolStripMenuItem1.PerformClick()
                 Pump()
                 Assert.Contains("シフトJIS本文", Opened().Single(Function(f) f.txtSubject.Text = "三通目").txtMain.Text)
-                AnswerDialog(outside)
+                AnswerFileDialog(main.OpenFileDialog1, outside)
                 main.ファイル名を指定して開くFToolStripMenuItem.PerformClick()
                 Pump()
                 Dim fromFile = Opened().Single(Function(f) f.Text = "j1outside.txt")
                 Assert.Equal("外のメール", fromFile.txtSubject.Text)
                 Assert.Contains("外の本文", fromFile.txtMain.Text)
                 main.メールファイルを開くWToolStripMenuItem.PerformClick()
-                WaitFor(Function() Handed().Length = 1)
+                Assert.Equal({Path.Combine(Root, "acc1", "受信", names(2))}, Shelled())
             End Sub)
         Assert.Empty(Boxes)
         ' Opened mails count as read; the mail file itself goes to the shell.
         Assert.All(Index("\acc1\受信"), Sub(l) Assert.Equal("1", l(9)))
-        Assert.Equal({Path.Combine(Root, "acc1", "受信", names(2))}, Handed())
     End Sub
 
     ''' <summary>Selects the attachment whose list text starts with name.</summary>
@@ -198,7 +167,6 @@ Public Class IssueJ1Tests
     <Fact>
     Public Sub AttachmentsOpenAfterAlertWithEncodingWithProgramAndSave()
         App.Fresh()
-        File.Delete(ShellLog)
         Dim saved As String = Path.Combine(Path.GetTempPath(), "j1saved.txt")
         File.Delete(saved)
         ' qp.txt claims 8bit but is quoted-printable UTF-8: only the chosen encoding decodes it.
@@ -218,7 +186,7 @@ Public Class IssueJ1Tests
                         f.btnYes.PerformClick()
                     End Sub)
                 main.開くOToolStripMenuItem.PerformClick()
-                WaitFor(Function() Handed().Length = 1)
+                Shelled(1)
                 SelectAttach(main.lvwAttach, "qp.txt")
                 WhenShown(Of frmEncodingA)(
                     Sub(f)
@@ -227,18 +195,18 @@ Public Class IssueJ1Tests
                         f.btnOpen.PerformClick()
                     End Sub)
                 main.エンコードを指定して開くEToolStripMenuItem2.PerformClick()
-                WaitFor(Function() Handed().Length = 2)
+                Shelled(2)
                 ' The chosen program (here the same recording script) is given the decoded file.
                 SelectAttach(main.lvwAttach, "note.txt")
-                AnswerDialog(Path.Combine(Path.GetDirectoryName(ShellLog), "xdg-open"))
+                AnswerFileDialog(main.OpenFileDialog1, Path.Combine(Root, "fakebin", "xdg-open"))
                 main.プログラムをから開くQToolStripMenuItem.PerformClick()
-                WaitFor(Function() Handed().Length = 3)
-                AnswerDialog(saved)
+                Shelled(3)
+                AnswerFileDialog(main.SaveFileDialogAttach, saved)
                 main.保存SToolStripMenuItem.PerformClick()
                 Pump()
             End Sub)
         Assert.Empty(Boxes)
-        Dim h = Handed()
+        Dim h = Shelled(3)
         Assert.Equal("note.txt", Path.GetFileName(h(0)))
         Assert.Equal("添付の中身", File.ReadAllText(h(0), Encoding.GetEncoding("Shift_JIS")))
         Assert.Equal("日本", File.ReadAllText(h(1), Encoding.UTF8).Trim())

@@ -260,8 +260,9 @@ Partial Public Class frmMain
                 strDir.ToLower.StartsWith(ROOTPATH.ToLower & "\runtimes") = False Then
                 ' This leaves a path relative to the root that begins with "\". For example,
                 ' ROOTPATH "C:\Mail" and "C:\Mail\acct\in" become "\acct\in,0". Replace removes
-                ' every occurrence and is case-sensitive.
-                strDir = strDir.Replace(ROOTPATH, "")
+                ' every occurrence and is case-sensitive. Mono gives "/" between the folders,
+                ' which become "\" as folders.txt and the tree hold them.
+                strDir = strDir.Replace(ROOTPATH, "").Replace("/", "\")
                 sbdFolders.Append(strDir & ",0" & vbCrLf)
             End If
         Next

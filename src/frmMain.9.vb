@@ -405,6 +405,19 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' Windows does not select on Ctrl+Up/Down in the tree. Mono's TreeView moves the selection
+    ''' before KeyDown runs, so FolderUp and FolderDown would move the neighbouring folder; that
+    ''' selection is refused here. Setting the node the tree already has clears Mono's keyboard
+    ''' mark, which a refused selection keeps, so the folder's own selection that follows passes.
+    ''' </summary>
+    Private Sub treFolders_BeforeSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles treFolders.BeforeSelect
+        If e.Action = TreeViewAction.ByKeyboard AndAlso (Control.ModifierKeys And Keys.Control) = Keys.Control Then
+            e.Cancel = True
+            treFolders.SelectedNode = treFolders.SelectedNode
+        End If
+    End Sub
+
     Private Sub メールファイルを開くWToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles メールファイルを開くWToolStripMenuItem.Click
         If dgvMain.SelectedRows.Count > 0 Then
             Dim intRow As Integer = dgvMain.SelectedRows(0).Index

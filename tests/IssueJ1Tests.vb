@@ -214,4 +214,152 @@ Public Class IssueJ1Tests
         Assert.Equal("添付の中身", File.ReadAllText(saved, Encoding.GetEncoding("Shift_JIS")))
         Assert.Contains("AlertOpenAttach:0", ReadSjis("env.txt"))
     End Sub
+
+    Private Shared Function Files(folder As String) As String()
+        Return Directory.GetFiles(Path.Combine(Root, folder.TrimStart("\"c).Replace("\"c, "/"c))).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub DeleteKeyTrashAndEmptyTrashFromBothMenusWithUnreadMarks()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                Dim names = PutMails(main, "\acc1\受信", Mail("m1"), Mail("m2"), Mail("m3"))
+                Dim inbox = Node(main, "\acc1\受信"), trash = Node(main, "\acc1\ごみ箱")
+                Dim dgv = Grid(main)
+                ' Delete in the list moves the unread mail to the trash, which turns red.
+                Click(dgv, 0)
+                Press(dgv, Keys.Delete)
+                Assert.Equal(Drawing.Color.Red, trash.ForeColor)
+                Assert.Equal({names(0), "index.txt"}, Files("\acc1\ごみ箱"))
+                ' Delete in the trash removes it for good.
+                main.treFolders.SelectedNode = trash
+                Pump()
+                Click(dgv, 0)
+                Answers.Enqueue(DialogResult.Yes)
+                Press(dgv, Keys.Delete)
+                Assert.Equal({"index.txt"}, Files("\acc1\ごみ箱"))
+                Assert.Equal(0, dgv.RowCount)
+                ' The other two go to the trash; the marks are then wrong until F5 counts again.
+                main.treFolders.SelectedNode = inbox
+                Pump()
+                dgv.SelectAll()
+                Press(dgv, Keys.Delete)
+                inbox.ForeColor = Drawing.Color.Red
+                trash.ForeColor = Drawing.Color.Black
+                main.treFolders.SelectedNode = inbox.Parent
+                Press(main.treFolders, Keys.F5)
+                Assert.Equal({Drawing.Color.Black, Drawing.Color.Red}, {inbox.ForeColor, trash.ForeColor})
+                ' Tree menu ごみ箱を空にする with the trash selected.
+                main.treFolders.SelectedNode = trash
+                Pump()
+                Assert.Equal(2, dgv.RowCount)
+                Answers.Enqueue(DialogResult.Yes)
+                main.tsmiEmpty.PerformClick()
+                Pump()
+                Assert.Equal({"index.txt"}, Files("\acc1\ごみ箱"))
+                Assert.Equal(0, dgv.RowCount)
+                ' 操作>ごみ箱を空に from another folder; 未読の更新 then finds no unread mail.
+                PutMails(main, "\acc1\受信", Mail("m4"))
+                Click(dgv, 0)
+                Press(dgv, Keys.Delete)
+                Answers.Enqueue(DialogResult.Yes)
+                main.ごみ箱を空にEToolStripMenuItem.PerformClick()
+                Pump()
+                trash.ForeColor = Drawing.Color.Red
+                main.treFolders.SelectedNode = inbox.Parent
+                main.未読の更新NToolStripMenuItem1.PerformClick()
+                Assert.Equal(Drawing.Color.Black, trash.ForeColor)
+            End Sub)
+        Assert.Equal(3, Boxes.Count)
+        Assert.All(Boxes, Sub(b) Assert.Equal("メールを完全に削除しますか？", b))
+        Assert.Equal({"index.txt"}, Files("\acc1\ごみ箱"))
+        Assert.Empty(Index("\acc1\ごみ箱"))
+        Assert.Empty(Index("\acc1\受信"))
+    End Sub
+
+    ''' <summary>Types name into the tree's label editor that BeginEdit opened and ends the edit.</summary>
+    Private Shared Sub TypeLabel(tree As TreeView, name As String)
+        Dim box = CType(GetType(TreeView).GetField("edit_text_box", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tree), TextBox)
+        box.Text = name
+        tree.SelectedNode.EndEdit(False)
+        Pump()
+    End Sub
+
+    ''' <summary>Ctrl+key as it reaches the tree: Mono takes the held Ctrl from its X11 keyboard state.</summary>
+    Private Shared Sub PressCtrl(c As Control, key As Keys)
+        Dim kb As Object = Type.GetType("System.Windows.Forms.XplatUIX11, System.Windows.Forms").GetField("Keyboard", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim state = CType(kb.GetType.GetField("key_state_table", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(kb), Byte())
+        state(Keys.ControlKey) = &H80
+        Press(c, Keys.Control Or key)
+        state(Keys.ControlKey) = 0
+    End Sub
+
+    Private Shared Function Children(n As TreeNode) As String()
+        Return n.Nodes.Cast(Of TreeNode).Select(Function(c) c.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub FoldersRebuildFromDiskRenameMoveAndOpenInShell()
+        App.Fresh()
+        Dim order As String() = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                ' Folders made outside the program come in with フォルダーファイルの再構成.
+                For Each d In {"a", "b", "b/c"}
+                    Directory.CreateDirectory(Path.Combine(Root, "acc1", "受信", d))
+                    File.WriteAllText(Path.Combine(Root, "acc1", "受信", d, "index.txt"), "")
+                Next
+                main.フォルダーファイルの再構成QToolStripMenuItem.PerformClick()
+                Pump()
+                Dim acc = Node(main, "\acc1")
+                ' The rebuilt tree takes the order of the disk.
+                Assert.Equal({"ごみ箱", "保存", "受信", "送信"}, Children(acc).OrderBy(Function(s) s, StringComparer.Ordinal))
+                Assert.Equal({"a", "b"}, Children(Node(main, "\acc1\受信")).OrderBy(Function(s) s))
+                Assert.NotNull(Node(main, "\acc1\受信\b\c"))
+                Assert.Contains("\acc1\受信\b\c,0", ReadSjis("folders.txt"))
+                ' Rename by menu and by F2; special folders are refused.
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信\a")
+                main.フォルダー名の変更NToolStripMenuItem.PerformClick()
+                TypeLabel(main.treFolders, "a2")
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信\b")
+                Press(main.treFolders, Keys.F2)
+                TypeLabel(main.treFolders, "b2")
+                main.treFolders.SelectedNode = Node(main, "\acc1\送信")
+                Press(main.treFolders, Keys.F2)
+                main.フォルダー名の変更NToolStripMenuItem.PerformClick()
+                Assert.True(Directory.Exists(Path.Combine(Root, "acc1", "受信", "a2")))
+                Assert.True(Directory.Exists(Path.Combine(Root, "acc1", "受信", "b2", "c")))
+                Assert.NotNull(Node(main, "\acc1\受信\b2\c"))
+                ' Up and down by menu and by Ctrl+arrow: the third folder of the account goes to 2nd, 4th, 3rd, 4th place.
+                Dim moved As String = acc.Nodes(2).Text
+                Dim others = Children(acc).Where(Function(c) c <> moved).ToArray()
+                Dim placed = Function(i As Integer) others.Take(i).Concat({moved}).Concat(others.Skip(i)).ToArray()
+                main.treFolders.SelectedNode = acc.Nodes(2)
+                main.上へUToolStripMenuItem.PerformClick()
+                Assert.Equal(placed(1), Children(acc))
+                PressCtrl(main.treFolders, Keys.Down)
+                PressCtrl(main.treFolders, Keys.Down)
+                Assert.Equal(placed(3), Children(acc))
+                PressCtrl(main.treFolders, Keys.Up)
+                Assert.Equal(placed(2), Children(acc))
+                main.フォルダーを下へ移動LToolStripMenuItem.PerformClick()
+                Assert.Equal(placed(3), Children(acc))
+                Assert.Equal(moved, main.treFolders.SelectedNode.Text)
+                order = Children(acc)
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信\b2")
+                main.エクスプローラで開くXToolStripMenuItem.PerformClick()
+                Assert.Equal({Path.Combine(Root, "acc1", "受信", "b2")}, Shelled())
+            End Sub)
+        Assert.Equal({"このフォルダーの名前は変更できません。" & vbCrLf & "画面設定から変更してください。"}, Boxes.Distinct())
+        Assert.Equal(2, Boxes.Count)
+        Dim lines = ReadSjis("folders.txt").Where(Function(l) l.StartsWith("\acc1\")).Select(Function(l) l.Split(","c)(0)).ToArray()
+        Assert.Equal(order.Select(Function(c) "\acc1\" & c), lines.Where(Function(l) l.Count(Function(c) c = "\"c) = 2))
+        Assert.Contains("\acc1\受信\b2\c", lines)
+        Assert.Contains("\acc1\受信\a2", lines)
+    End Sub
 End Class

@@ -401,8 +401,9 @@ GetOut:
 
                             If strPath.ToLower <> ROOTPATH.ToLower Then
                                 ' This takes the first path segment below ROOTPATH. For example,
-                                ' ROOTPATH "C:\m" and strPath "C:\m\a1\Inbox" give "a1".
-                                strFolder = strPath.Substring(ROOTPATH.Length + 1, strPath.Length - ROOTPATH.Length - 1)
+                                ' ROOTPATH "C:\m" and strPath "C:\m\a1\Inbox" give "a1". Subfolders come from
+                                ' GetDirectories, which on Mono joins with "/".
+                                strFolder = strPath.Substring(ROOTPATH.Length + 1, strPath.Length - ROOTPATH.Length - 1).Replace("/", "\")
                                 If strFolder.IndexOf("\") < 0 Then
                                 Else
                                     strFolder = strFolder.Substring(0, strFolder.IndexOf("\"))

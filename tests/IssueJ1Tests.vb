@@ -280,6 +280,117 @@ Public Class IssueJ1Tests
         Assert.Empty(Index("\acc1\受信"))
     End Sub
 
+    <Fact>
+    Public Sub ImportSplitsFileOfMailsIntoFolderAndIndexesThem()
+        App.Fresh()
+        Dim source As String = Path.Combine(Path.GetTempPath(), "j1import.txt")
+        File.WriteAllText(source, Mail("取込1") & "." & vbCrLf & Mail("取込2", from:="b@example.com") & "." & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                main.treFolders.SelectedNode = Node(main, "\acc1\保存")
+                Pump()
+                AnswerFileDialog(main.OpenFileDialog1, source)
+                main.インポートIToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.Equal({"取込1", "取込2"}, Grid(main).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("clmSubject").Value)).OrderBy(Function(s) s))
+            End Sub)
+        Assert.Equal({"完了"}, Boxes)
+        Dim idx = Index("\acc1\保存")
+        Assert.Equal({"a@example.com", "b@example.com"}, idx.Select(Function(l) l(1)).OrderBy(Function(s) s))
+        Assert.All(idx, Sub(l) Assert.True(File.Exists(Path.Combine(Root, "acc1", "保存", l(4)))))
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next frmSearch with the text in the one target field, then hands the result
+    ''' window to results and returns the subjects it listed.
+    ''' </summary>
+    Private Shared Function Search(text As String, target As Func(Of frmSearch, CheckBox), results As Action(Of frmSearch2), Optional allFolders As Boolean = False) As List(Of String)
+        Dim found As New List(Of String)
+        WhenShown(Of frmSearch)(
+            Sub(f)
+                For Each c In {f.chkSubject, f.chkSender, f.chkMain, f.chkAttach}
+                    c.Checked = False
+                Next
+                target(f).Checked = True
+                f.txtSearch.Text = text
+                f.rdoFolder1.Checked = allFolders
+                f.btnSearch.PerformClick()
+            End Sub)
+        WhenShown(Of frmSearch2)(
+            Sub(f)
+                found.AddRange(Grid(f).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("clmSubject").Value)))
+                Try
+                    results(f)
+                Catch ex As Exception
+                    found.Add("failed: " & ex.ToString)
+                End Try
+                If Not f.IsDisposed Then f.Close()
+            End Sub)
+        Return found
+    End Function
+
+    <Fact>
+    Public Sub SearchBySubjectSenderAndAttachmentThenOpenReplyForwardPropertiesDelete()
+        App.Fresh()
+        Dim names As String() = Nothing
+        Dim windows As New List(Of String), attachOpened As String() = Nothing, prop As String = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                names = PutMails(main, "\acc1\受信", Mail("会議の案内", "alice@example.com", attach:="agenda.txt"),
+                                 Mail("雑談", "bob@example.com"), Mail("Re: 会議", "carol@example.com"))
+                Dim bySubject = Search("会議", Function(f) f.chkSubject, Sub(f) Return)
+                main.tsbSearch.PerformClick()
+                ' From the account with all its folders; a reply takes the account's settings.
+                Dim bySender = Search("BOB", Function(f) f.chkSender,
+                    Sub(f)
+                        If Grid(f).RowCount = 0 Then Return
+                        Click(Grid(f), 0)
+                        f.返信RToolStripMenuItem.PerformClick()
+                    End Sub, True)
+                main.treFolders.SelectedNode = Node(main, "\acc1")
+                Pump()
+                Press(main.treFolders, Keys.Control Or Keys.F)
+                windows.AddRange(Opened().Select(Function(w) w.Text & "|" & w.txtSubject.Text))
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信")
+                Pump()
+                Dim byAttach = Search("agenda", Function(f) f.chkAttach,
+                    Sub(f)
+                        Dim g = Grid(f)
+                        Click(g, 0)
+                        SelectAttach(f.lvwAttach, "agenda.txt")
+                        WhenShown(Of frmAlertAttach)(Sub(a) a.btnYes.PerformClick())
+                        f.開くOToolStripMenuItem.PerformClick()
+                        attachOpened = Shelled()
+                        f.btnOK.PerformClick()
+                        f.返信RToolStripMenuItem.PerformClick()
+                        f.転送FToolStripMenuItem.PerformClick()
+                        Pump()
+                        windows.AddRange(Opened().Where(Function(w) w.txtSubject.Text <> "Re:雑談").Select(Function(w) w.Text & "|" & w.txtSubject.Text))
+                        f.プロパティPToolStripMenuItem.PerformClick()
+                        Pump()
+                        prop = Application.OpenForms.OfType(Of frmProperty).Single().lvwProperty.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "件名").SubItems(1).Text
+                        Answers.Enqueue(DialogResult.Yes)
+                        f.削除DToolStripMenuItem.PerformClick()
+                    End Sub)
+                main.検索FToolStripMenuItem1.PerformClick()
+                Assert.Equal({"Re: 会議", "会議の案内"}, bySubject.OrderBy(Function(s) s, StringComparer.Ordinal))
+                Assert.Equal({"雑談"}, bySender)
+                Assert.Equal({"会議の案内"}, byAttach)
+                ' After the results close, the list is read again without the deleted mail.
+                Assert.Equal(2, Grid(main).RowCount)
+            End Sub)
+        Assert.Equal({"メールを完全に削除しますか？"}, Boxes)
+        Assert.Equal("agenda.txt", Path.GetFileName(attachOpened.Single()))
+        Assert.Equal({"会議の案内|会議の案内", "転送|Fwd:会議の案内", "返信|Re:会議の案内", "返信|Re:雑談"}, windows.OrderBy(Function(s) s, StringComparer.Ordinal))
+        Assert.Equal("会議の案内", prop)
+        Assert.False(File.Exists(Path.Combine(Root, "acc1", "受信", names(0))))
+        Assert.Equal({names(1), names(2)}, Index("\acc1\受信").Select(Function(l) l(4)))
+    End Sub
+
     ''' <summary>Types name into the tree's label editor that BeginEdit opened and ends the edit.</summary>
     Private Shared Sub TypeLabel(tree As TreeView, name As String)
         Dim box = CType(GetType(TreeView).GetField("edit_text_box", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tree), TextBox)

@@ -337,7 +337,7 @@ Partial Public Class frmMain
 
                 Dim dimTAG As New ArrayList
                 Dim dimNAME As New ArrayList
-                For Each lvi As ListViewItem In lvwAttach.SelectedItems
+                For Each lvi As ListViewItem In lvwAttachR.SelectedItems
                     If GetFileNameOnly(lvi.Text) = "temp.html" And strProgramPath = "" Then
                         booHTMLConv = True
                     End If

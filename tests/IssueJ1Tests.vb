@@ -391,6 +391,87 @@ Public Class IssueJ1Tests
         Assert.Equal({names(1), names(2)}, Index("\acc1\受信").Select(Function(l) l(4)))
     End Sub
 
+    <Fact>
+    Public Sub RelatedMailsListThreadAcrossFoldersAndOpenWithAttachmentAndProperties()
+        App.Fresh()
+        Dim listed As String() = Nothing, again As String() = Nothing, prop As String = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMails(main, "\acc1\送信", Mail("返事2", headers:="Message-ID: <t3@x>" & vbCrLf & "References: <t1@x> <t2@x>" & vbCrLf))
+                PutMails(main, "\acc1\受信", Mail("最初", headers:="Message-ID: <t1@x>" & vbCrLf),
+                         Mail("返事1", headers:="Message-ID: <t2@x>" & vbCrLf & "In-Reply-To: <t1@x>" & vbCrLf & "References: <t1@x>" & vbCrLf, attach:="memo.txt"),
+                         Mail("無関係", headers:="Message-ID: <z@x>" & vbCrLf))
+                Click(Grid(main), 0)
+                main.関連メール表示SToolStripMenuItem.PerformClick()
+                Pump()
+                Dim r = Application.OpenForms.OfType(Of frmReferences).Single()
+                Dim g = Grid(r)
+                listed = g.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("clmSubject").Value)).ToArray()
+                Dim reply = g.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("clmSubject").Value) = "返事1").Index
+                Click(g, reply)
+                SelectAttach(r.lvwAttach, "memo.txt")
+                WhenShown(Of frmAlertAttach)(Sub(a) a.btnYes.PerformClick())
+                r.開くOToolStripMenuItem.PerformClick()
+                Assert.Equal("memo.txt", Path.GetFileName(Shelled().Single()))
+                r.btnOK.PerformClick()
+                Pump()
+                Assert.Equal({"返事1"}, Opened().Select(Function(f) f.txtSubject.Text))
+                r.プロパティPToolStripMenuItem.PerformClick()
+                Pump()
+                prop = Application.OpenForms.OfType(Of frmProperty).Single().lvwProperty.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "件名").SubItems(1).Text
+                r.Close()
+                ' From the last mail of the thread through 操作>関連メール表示.
+                main.treFolders.SelectedNode = Node(main, "\acc1\送信")
+                Pump()
+                Click(Grid(main), 0)
+                main.tsmReferences.PerformClick()
+                Pump()
+                again = Grid(Application.OpenForms.OfType(Of frmReferences).Single()).Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("clmSubject").Value)).ToArray()
+            End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal({"最初", "返事1", "返事2"}, listed.OrderBy(Function(s) s, StringComparer.Ordinal))
+        Assert.Equal({"最初", "返事1", "返事2"}, again.OrderBy(Function(s) s, StringComparer.Ordinal))
+        Assert.Equal("返事1", prop)
+    End Sub
+
+    ''' <summary>
+    ''' The HTML part opened from frmReferences' attachment list gets its inline image linked, as it
+    ''' does in the main window: AttachFileOpen looked at the main window's list for temp.html.
+    ''' </summary>
+    <Fact>
+    Public Sub HtmlPartOpenedFromRelatedMailsLinksItsImage()
+        App.Fresh()
+        Dim html As String = "<p>画像<img src=""cid:pic1@x""></p>"
+        Dim m As String = "From: a@example.com" & vbCrLf & "To: acc1@localhost" & vbCrLf & "Subject: html" & vbCrLf & "Message-ID: <h1@x>" & vbCrLf &
+            "MIME-Version: 1.0" & vbCrLf & "Content-Type: multipart/mixed; boundary=""b1""" & vbCrLf & vbCrLf &
+            "--b1" & vbCrLf & "Content-Type: text/html; charset=UTF-8" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf &
+            Convert.ToBase64String(Encoding.UTF8.GetBytes(html)) & vbCrLf &
+            "--b1" & vbCrLf & "Content-Type: image/png; name=""pic.png""" & vbCrLf & "Content-ID: <pic1@x>" & vbCrLf &
+            "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf & "iVBORw0KGgo=" & vbCrLf & "--b1--" & vbCrLf
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMails(main, "\acc1\受信", m)
+                Click(Grid(main), 0)
+                main.関連メール表示SToolStripMenuItem.PerformClick()
+                Pump()
+                Dim r = Application.OpenForms.OfType(Of frmReferences).Single()
+                Click(Grid(r), 0)
+                SelectAttach(r.lvwAttach, "temp.html")
+                WhenShown(Of frmAlertAttach)(Sub(a) a.btnYes.PerformClick())
+                r.開くOToolStripMenuItem.PerformClick()
+                Shelled()
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim opened As String = Shelled().Single()
+        Assert.Equal("temp.html", Path.GetFileName(opened))
+        Assert.Contains("<img src=""pic.png"">", File.ReadAllText(opened))
+        Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(opened), "pic.png")))
+    End Sub
+
     ''' <summary>Types name into the tree's label editor that BeginEdit opened and ends the edit.</summary>
     Private Shared Sub TypeLabel(tree As TreeView, name As String)
         Dim box = CType(GetType(TreeView).GetField("edit_text_box", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tree), TextBox)

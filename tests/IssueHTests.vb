@@ -306,7 +306,8 @@ Public Class IssueHReceiveTests
             End Sub)
         Assert.Empty(Index("acc1", FOLDERRECEIVE))
         Assert.Single(MailServers.Mails())
-        Assert.Contains(Boxes, Function(b) b.StartsWith("メッセージ応答エラー") AndAlso b.Contains("-ERR"))
+        ' POP3 の -ERR がそのまま利用者に示される
+        Assert.StartsWith("メッセージ応答エラー" & vbCrLf & "-ERR", Boxes.Single())
         Assert.StartsWith("自動受信OFF", status)
     End Sub
 

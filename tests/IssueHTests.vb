@@ -6,7 +6,7 @@
 Public Class MailServers
     Implements IDisposable
 
-    Public Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "puffmailer-tests-mail")
+    Public Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "puffmailer-mail")
 
     Public Sub New()
         Run("start")

@@ -265,7 +265,7 @@ CheckF:
 
         Dim stbGroup As System.Text.StringBuilder = New System.Text.StringBuilder()
 
-        treGroup.Nodes.Remove(treGroup.SelectedNode)
+        treGroup.SelectedNode.Remove()
 
         Dim clmGroup As DataGridViewRow
         For Each clmGroup In dgvAddress.Rows
@@ -715,7 +715,7 @@ SKIP_ADD:
     Private Sub treGroup_KeyDown(sender As Object, e As KeyEventArgs) Handles treGroup.KeyDown
         Select Case e.KeyCode
             Case Keys.Delete
-                treGroup.Nodes.Remove(treGroup.SelectedNode)
+                treGroup.SelectedNode.Remove()
             Case Keys.F2
                 treGroup.SelectedNode.BeginEdit()
             Case Keys.Up

@@ -1,0 +1,160 @@
+' Issue J2: accounts, address book, settings, printing, text tools, tray, help, each as a user runs it.
+Public Class IssueJ2Tests
+
+    ''' <summary>The account node of the tree, selected as a click would.</summary>
+    Private Shared Function SelectNode(main As frmMain, fullPath As String) As TreeNode
+        Dim hit As TreeNode = Nothing
+        Dim walk As Action(Of TreeNode) = Sub(n)
+                                              If n.FullPath = fullPath Then hit = n
+                                              For Each c As TreeNode In n.Nodes : walk(c) : Next
+                                          End Sub
+        walk(main.treFolders.Nodes(0))
+        main.treFolders.SelectedNode = hit
+        Pump()
+        Return hit
+    End Function
+
+    <Fact>
+    Public Sub AccountCreatedWithReplyToThenRenamedThenDeleted()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                ' An empty account name is refused and the dialog stays open for the fix.
+                Dim stayed As Boolean, listed As Object = Nothing
+                WhenShown(Of frmReplyto)(Sub(r)
+                                             r.txtAddress.Text = "reply@localhost"
+                                             r.btnOK.PerformClick()
+                                         End Sub)
+                WhenShown(Of frmAccountNew)(
+                    Sub(f)
+                        f.txtSMTP.Text = "127.0.0.1" : f.txtSMTPPort.Text = "25"
+                        f.txtPOP.Text = "127.0.0.1" : f.txtPOPPort.Text = "110"
+                        f.txtPOPUser.Text = "test" : f.txtSenderName.Text = "テスト" : f.txtFrom.Text = "test@localhost"
+                        f.btnOK.PerformClick()
+                        stayed = f.Visible
+                        f.btnAdd.PerformClick()
+                        f.txtAccount.Text = "acc1"
+                        f.btnOK.PerformClick()
+                    End Sub)
+                main.新規アカウント作成AToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.True(stayed)
+                Assert.Equal({"アカウント名をを入力してください。"}, Boxes.ToArray())
+                Assert.Contains("ReplyToList:reply@localhost ", ReadSjis("acc1\account.txt"))
+
+                ' Rename: folder, folders.txt, AutoReceiveAccounts and sort.txt follow.
+                WriteSettings(ENVFILE, "AutoReceiveAccounts", "acc1/")
+                File.WriteAllText(Path.Combine(Root, "acc1", "sort.txt"),
+                                  "<><件名>が<x><を含む>時 <移動><" & ROOTPATH & "\acc1\受信>" & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
+                SelectNode(main, "\acc1\受信")
+                WhenShown(Of frmAccountEdit)(Sub(f)
+                                                 listed = f.lstReplyTo.Items(0)
+                                                 f.txtAccount.Text = "acc2"
+                                                 f.btnOK.PerformClick()
+                                             End Sub)
+                main.アカウント編集EToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.Equal("reply@localhost", listed)
+                Assert.True(Directory.Exists(Path.Combine(Root, "acc2", "受信")))
+                Assert.False(Directory.Exists(Path.Combine(Root, "acc1")))
+                Assert.Contains("\acc2\受信,0", ReadSjis("folders.txt"))
+                Assert.DoesNotContain(ReadSjis("folders.txt"), Function(l) l.Contains("acc1"))
+                Assert.Equal("acc2/", ReadSetting(ENVFILE, "AutoReceiveAccounts"))
+                Assert.Equal("<><件名>が<x><を含む>時 <移動><" & ROOTPATH & "\acc2\受信>", ReadSjis("acc2\sort.txt")(0))
+                Assert.Equal("PuffMailer -acc2-", main.Text)
+
+                ' Delete, after both confirmations.
+                SelectNode(main, "\acc2")
+                Answers.Enqueue(DialogResult.Yes) : Answers.Enqueue(DialogResult.Yes)
+                main.アカウント削除DToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.False(Directory.Exists(Path.Combine(Root, "acc2")))
+                Assert.DoesNotContain(ReadSjis("folders.txt"), Function(l) l.Contains("acc2"))
+                Assert.Empty(main.treFolders.Nodes(0).Nodes)
+            End Sub)
+    End Sub
+
+    ''' <summary>The open window of type T.</summary>
+    Private Shared Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>Renames a tree node as the user does: F2/menu starts the edit, typing, Enter.</summary>
+    Private Shared Sub TypeLabel(tree As TreeView, node As TreeNode, text As String)
+        tree.SelectedNode = node
+        node.BeginEdit()
+        Pump(100)
+        tree.Controls.OfType(Of TextBox)().First().Text = text
+        node.EndEdit(False)
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub AddressBookContactsAndGroupsSaveToBothFiles()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                main.tsbAddress.PerformClick()
+                Pump()
+                Dim book = OpenForm(Of frmAddress)()
+                Dim root = book.treGroup.Nodes(0)
+                ' Groups: two new ones, one renamed, moved up and down, one deleted.
+                book.treGroup.SelectedNode = root
+                book.新規フォルダNToolStripMenuItem.PerformClick()
+                book.treGroup.SelectedNode = root
+                book.新規フォルダNToolStripMenuItem.PerformClick()
+                TypeLabel(book.treGroup, root.Nodes(1), "Work")
+                book.上へUToolStripMenuItem.PerformClick()
+                Assert.Equal({"Work", "新しいグループ(1)"}, root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                book.下へDToolStripMenuItem.PerformClick()
+                book.上へUToolStripMenuItem.PerformClick()
+                book.treGroup.SelectedNode = root.Nodes(1)
+                book.フォルダ削除DToolStripMenuItem.PerformClick()
+                Assert.Equal({"Work"}, root.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+
+                ' Contacts: two added, one edited, one deleted.
+                book.treGroup.SelectedNode = root
+                For Each c In {"Ann,ann@x.jp", "Bob,bob@x.jp"}
+                    WhenShown(Of frmAddressEdit)(Sub(f)
+                                                     f.txtName.Text = c.Split(","c)(0)
+                                                     f.txtAddress.Text = c.Split(","c)(1)
+                                                     f.btnOK.PerformClick()
+                                                 End Sub)
+                    book.tsbAdd.PerformClick()
+                    Pump()
+                Next
+                book.dgvAddress.Rows(0).Selected = True
+                WhenShown(Of frmAddressEdit)(Sub(f)
+                                                 f.txtMemo.Text = "友人"
+                                                 f.btnOK.PerformClick()
+                                             End Sub)
+                book.tsbEdit.PerformClick()
+                Pump()
+                book.dgvAddress.ClearSelection()
+                book.dgvAddress.Rows(1).Selected = True
+                Answers.Enqueue(DialogResult.Yes)
+                book.tsbDelete.PerformClick()
+                Pump()
+                Assert.Equal(1, book.dgvAddress.Rows.Count)
+
+                ' Ann dragged onto Work.
+                book.dgvAddress.Rows(0).Selected = True
+                Dim b = root.Nodes(0).Bounds
+                Dim pt = book.treGroup.PointToScreen(New Drawing.Point(b.X + 5, b.Y + b.Height \ 2))
+                GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                    book.treGroup, {New DragEventArgs(New DataObject("draging"), 0, pt.X, pt.Y, DragDropEffects.All, DragDropEffects.Move)})
+
+                ' アドレス帳更新 writes both files; 新規メール addresses the selected contact.
+                book.btnEditAddress.PerformClick()
+                book.tsbNewmail.PerformClick()
+                Pump()
+                Assert.Equal("Ann<ann@x.jp>,", OpenForm(Of frmNewMail)().txtAddress.Text)
+            End Sub)
+        Assert.Equal({"選択されたアドレスをアドレス帳から削除しますか？"}, Boxes.ToArray())
+        Assert.Equal({"Ann,ann@x.jp,友人,Work"}, ReadSjis("address.txt").Where(Function(l) l <> "").ToArray())
+        Assert.Equal({"全てのアドレス\Work"}, ReadSjis("addressf.txt").Where(Function(l) l <> "").ToArray())
+    End Sub
+End Class

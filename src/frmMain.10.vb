@@ -394,11 +394,13 @@ Partial Public Class frmMain
         ' The loop ends only after both directions have stopped. Each one stops at a character
         ' outside [-_.a-zA-Z0-9@] or at the edge of the text.
         Do Until boolEnd = True And boolStart = True
-            If intP - i < 0 Then
+            ' Each edge is checked only while its own side is still scanning, so an address near
+            ' the start or end of the text keeps the end already found on its other side.
+            If boolEnd = False AndAlso intP - i < 0 Then
                 intPre = 0
                 boolEnd = True
             End If
-            If intP + i >= strText.Length Then
+            If boolStart = False AndAlso intP + i >= strText.Length Then
                 intPost = strText.Length
                 boolStart = True
             End If

@@ -157,4 +157,69 @@ Public Class IssueJ2Tests
         Assert.Equal({"Ann,ann@x.jp,友人,Work"}, ReadSjis("address.txt").Where(Function(l) l <> "").ToArray())
         Assert.Equal({"全てのアドレス\Work"}, ReadSjis("addressf.txt").Where(Function(l) l <> "").ToArray())
     End Sub
+
+    ''' <summary>A stored mail with its index line in the account's receive folder.</summary>
+    Private Shared Sub PutMail(account As String, from As String, body As String)
+        Dim folder As String = Path.Combine(Root, account, FOLDERRECEIVE)
+        Dim name As String = "20260101090000" & Directory.GetFiles(folder).Length & ".txt"
+        File.WriteAllText(Path.Combine(folder, name),
+            "From: " & from & vbCrLf & "To: test@localhost" & vbCrLf & "Subject: hello" & vbCrLf &
+            "Date: Thu, 01 Jan 2026 09:00:00 +0900" & vbCrLf & "Message-ID: <" & name & "@localhost>" & vbCrLf &
+            "MIME-Version: 1.0" & vbCrLf & "Content-Type: text/plain; charset=us-ascii" & vbCrLf & vbCrLf & body & vbCrLf, Encoding.ASCII)
+        File.AppendAllText(Path.Combine(folder, "index.txt"),
+            "hello," & from & ",test@localhost,2026/01/01 09:00:00," & name & ",<" & name & "@localhost>,,,,1,," & vbCrLf, Encoding.UTF8)
+    End Sub
+
+    <Fact>
+    Public Sub AddressesAddedFromMailAndTextArePickedForToCcBcc()
+        App.Fresh()
+        Dim picked As String() = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMail("acc1", "Taro <taro@x.jp>", "mail hanako@x.jp please")
+                SelectNode(main, "\acc1\" & FOLDERRECEIVE)
+                ' アドレス帳に追加 from the mail's sender, then from an address in the text.
+                WhenShown(Of frmAddressEdit)(Sub(f) f.btnOK.PerformClick())
+                main.アドレス帳に追加AToolStripMenuItem.PerformClick()
+                Pump()
+                main.txtMain1.SelectionStart = main.txtMain1.Text.IndexOf("nako")
+                WhenShown(Of frmAddressEdit)(Sub(f)
+                                                 f.txtName.Text = "Hanako"
+                                                 f.btnOK.PerformClick()
+                                             End Sub)
+                main.tsmAddress.PerformClick()
+                Pump()
+
+                ' The recipients picker: Taro to To and Bcc, Hanako to Cc.
+                main.新規メール作成NToolStripMenuItem.PerformClick()
+                Pump()
+                Dim compose = OpenForm(Of frmNewMail)()
+                WhenShown(Of frmAddressSelect)(
+                    Sub(f)
+                        f.dgvAddress.ClearSelection() : f.dgvAddress.Rows(0).Selected = True
+                        f.btnAddAddress.PerformClick() : f.btnAddBcc.PerformClick()
+                        f.dgvAddress.ClearSelection() : f.dgvAddress.Rows(1).Selected = True
+                        f.btnAddCc.PerformClick()
+                        f.btnOK.PerformClick()
+                    End Sub)
+                compose.btnAddress.PerformClick()
+                Pump()
+                ' Enter in the Cc box with both contacts matching opens frmAddressMini; Enter there picks the row.
+                WhenShown(Of frmAddressMini)(
+                    Sub(f)
+                        f.dgvAddress.ClearSelection() : f.dgvAddress.Rows(0).Selected = True
+                        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                            Invoke(f.dgvAddress, {New KeyEventArgs(Keys.Enter)})
+                    End Sub)
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                    Invoke(compose.txtCC, {New KeyEventArgs(Keys.Enter)})
+                Pump()
+                picked = {compose.txtAddress.Text, compose.txtCC.Text, compose.txtBCC.Text}
+            End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal({"Taro,taro@x.jp,,", "Hanako,hanako@x.jp,,"}, ReadSjis("address.txt").Where(Function(l) l <> "").ToArray())
+        Assert.Equal({"Taro<taro@x.jp>,", "Hanako<hanako@x.jp>,Taro<taro@x.jp>,", "Taro<taro@x.jp>,"}, picked)
+    End Sub
 End Class

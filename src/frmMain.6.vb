@@ -165,7 +165,9 @@ Partial Public Class frmMain
                             Do While sr.Peek >= 0
                                 ' Lines are trimmed, and blank lines are dropped from the
                                 ' rewritten file.
-                                str1 = Trim(sr.ReadLine())
+                                ' A rule's target ends in ">", read here as "\>" so a rule moving into the
+                                ' special folder itself ("...\acc\ごみ箱>") follows the rename too.
+                                str1 = Trim(sr.ReadLine()).Replace(">", "\>")
                                 If str1 <> "" Then
                                     If preFolderReceive <> stvAccount.NewFolderReceive Then
                                         If str1.IndexOf(preF1) > -1 Then
@@ -187,7 +189,7 @@ Partial Public Class frmMain
                                             str1 = str1.Replace(preF4, newF4)
                                         End If
                                     End If
-                                    sb.Append(str1 & vbNewLine)
+                                    sb.Append(str1.Replace("\>", ">") & vbNewLine)
                                 End If
                             Loop
                             ' The reader must be closed before FileOpen reopens the same file for

@@ -222,4 +222,72 @@ Public Class IssueJ2Tests
         Assert.Equal({"Taro,taro@x.jp,,", "Hanako,hanako@x.jp,,"}, ReadSjis("address.txt").Where(Function(l) l <> "").ToArray())
         Assert.Equal({"Taro<taro@x.jp>,", "Hanako<hanako@x.jp>,Taro<taro@x.jp>,", "Taro<taro@x.jp>,"}, picked)
     End Sub
+
+    <Fact>
+    Public Sub EnvAndViewSettingsAreSavedAndApplied()
+        App.Fresh()
+        Dim tmpFile As String = Path.Combine(Path.GetTempPath(), "PuffMailer", "j2.tmp")
+        Dim trash As String = Path.Combine(Root, "acc1", "Trash")
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                File.WriteAllText(tmpFile, "x")
+                File.WriteAllText(Path.Combine(Root, "acc1", "ごみ箱", "old.txt"), "x")
+                File.WriteAllText(Path.Combine(Root, "acc1", "ごみ箱", "index.txt"), "old,a,b,2026/01/01 09:00:00,old.txt,,,,,1,," & vbCrLf, Encoding.UTF8)
+                Dim rules As String = "<><件名>が<spam><を含む>時 <移動><" & ROOTPATH & "\acc1\ごみ箱>" & vbCrLf &
+                                      "<><件名>が<x><を含む>時 <移動><" & ROOTPATH & "\acc1\ごみ箱\x>" & vbCrLf
+                File.WriteAllText(Path.Combine(Root, "acc1", "sort.txt"), rules, Encoding.GetEncoding("Shift_JIS"))
+
+                ' 環境設定: timer, the accounts it receives, receive at start, password, clearing, charsets.
+                WhenShown(Of frmSettingEnv)(
+                    Sub(f)
+                        f.txtTimer.Text = "5"
+                        WhenShown(Of frmSettingSelectAccounts)(Sub(s)
+                                                                   s.chkAccount.SetItemChecked(0, True)
+                                                                   s.btnOK.PerformClick()
+                                                               End Sub)
+                        f.btnSelectAccount.PerformClick()
+                        f.rdoR1.Checked = True : f.rdoAccount0.Checked = True
+                        f.txtPass.Text = "pw" : f.txtPass2.Text = "pw"
+                        f.rdo1.Checked = True : f.rdoD1.Checked = True
+                        f.cmbCode.Text = "UTF-8"
+                        f.cmbRCode.Text = "その他" : f.txtRCode.Text = "EUC-JP"
+                        f.btnOK.PerformClick()
+                    End Sub)
+                main.環境設定EToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.True(main.tmrReceive.Enabled)
+                Assert.Equal({"utf-8", "euc-jp"}, {DEFAULTCHARSET, DEFAULTRECEIVECODE})
+
+                ' 画面設定: no preview, file name column, no toolbar, the trash folder renamed.
+                WhenShown(Of frmSettingView)(
+                    Sub(f)
+                        f.rdoPreview0.Checked = True : f.rdoFile1.Checked = True : f.rdoQuick0.Checked = True
+                        f.txtFolderTrash.Text = "Trash"
+                        f.btnOK.PerformClick()
+                    End Sub)
+                main.ビュー選択VToolStripMenuItem.PerformClick()
+                Pump()
+                Assert.False(main.txtMain1.Visible)
+                Assert.True(CType(main.Controls.Find("dgvMain", True)(0), DataGridView).Columns("clmFileName").Visible)
+                Assert.False(main.ToolStrip1.Visible)
+                Assert.Equal({"受信", "送信", "保存", "Trash"}, SelectNode(main, "\acc1").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+                Assert.Equal(rules.Replace("\ごみ箱", "\Trash"), String.Join(vbCrLf, ReadSjis("acc1\sort.txt")) & vbCrLf)
+
+                ' Leaving clears the temp folder and empties the (current account's) trash.
+                SelectNode(main, "\acc1\受信")
+                main.Close()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim env = ReadSjis("env.txt")
+        For Each l In {"ReceiveTimer:5", "AutoReceiveAccounts:acc1/", "ReceiveLoad:2", "LP:cHc=", "ClearTemp:1", "ClearDust:1",
+                       "DefaultCharset:UTF-8", "DefaultReceiveCharset:EUC-JP", "PreviewVisible:0", "ListFile:1", "QuickVisible:0", "FolderTrash:Trash"}
+            Assert.Contains(l, env)
+        Next
+        Assert.Contains("\acc1\Trash,0", ReadSjis("folders.txt"))
+        Assert.False(File.Exists(tmpFile))
+        Assert.Equal({"index.txt"}, Directory.GetFiles(trash).Select(Function(f) Path.GetFileName(f)).ToArray())
+    End Sub
 End Class

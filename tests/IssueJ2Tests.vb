@@ -290,4 +290,72 @@ Public Class IssueJ2Tests
         Assert.False(File.Exists(tmpFile))
         Assert.Equal({"index.txt"}, Directory.GetFiles(trash).Select(Function(f) Path.GetFileName(f)).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub AccountReceiveSendAndSortSettingsAreSavedAndApplied()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMail("acc1", "Taro <taro@x.jp>", "line1")
+                SelectNode(main, "\acc1\受信")
+
+                ' 受信設定: delete after receiving, read mails in blue, timeout.
+                WhenShown(Of frmSettingReceive)(Sub(f)
+                                                    f.rdo1.Checked = True
+                                                    f.txtR2.Text = "0" : f.txtG2.Text = "0" : f.txtB2.Text = "255"
+                                                    f.txtTimeout.Text = "30"
+                                                    f.btnOK.PerformClick()
+                                                End Sub)
+                main.受信設定RToolStripMenuItem.PerformClick()
+                Pump()
+                SelectNode(main, "\acc1\保存")
+                SelectNode(main, "\acc1\受信")
+                Dim grid = CType(main.Controls.Find("dgvMain", True)(0), DataGridView)
+                Assert.Equal(Drawing.Color.FromArgb(0, 0, 255).ToArgb(), grid.Rows(0).Cells(0).Style.ForeColor.ToArgb())
+
+                ' 送信設定: reply subject, a prefix built in frmSendRe, a signature above the quote.
+                WhenShown(Of frmSettingSend)(
+                    Sub(f)
+                        f.txtReSub.Text = "RE:"
+                        WhenShown(Of frmSendRe)(Sub(r)
+                                                    r.txtPrefix.Text = ""
+                                                    r.btnSenderName.PerformClick()
+                                                    r.btnSubject.PerformClick()
+                                                    r.btnOK.PerformClick()
+                                                End Sub)
+                        f.btnRe.PerformClick()
+                        f.txtSignature.Text = "署名"
+                        f.rdoS1.Checked = True
+                        f.btnOK.PerformClick()
+                    End Sub)
+                main.送信設定SToolStripMenuItem.PerformClick()
+                Pump()
+                main.tsbRe.PerformClick()
+                Pump()
+                Dim reply = OpenForm(Of frmNewMail)()
+                Assert.Equal("RE:hello", reply.txtSubject.Text)
+                Assert.StartsWith(vbCrLf & vbCrLf & "署名" & vbCrLf & vbCrLf & "Taro <taro@x.jp>hello" & vbCrLf & ">line1", reply.txtMain.Text)
+
+                ' 振り分け: a rule moving mails with "hello" in the subject to 保存.
+                main.振り分けHToolStripMenuItem.PerformClick()
+                Pump()
+                Dim sort = OpenForm(Of frmSort)()
+                sort.cmbSelect.SelectedItem = "件名" : sort.txtWo.Text = "hello" : sort.cmbFukumu.SelectedItem = "を含む"
+                sort.cmbSyori.SelectedItem = "移動"
+                sort.treFolders.SelectedNode = sort.treFolders.Nodes(0).Nodes(0).Nodes(2)
+                sort.btmAdd.PerformClick()
+                sort.btnOK.PerformClick()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim recv = ReadSjis("acc1\receive.txt")
+        For Each l In {"DelAfterPOP:1", "OldMailColor:0-0-255", "Timeout:30", "Sort:1"}
+            Assert.Contains(l, recv)
+        Next
+        Assert.Contains("ReturnPrefix:<送信者名><件名>", ReadSjis("acc1\send.txt"))
+        Assert.Equal("署名", ReadSjis("acc1\signature.txt")(0))
+        Assert.Equal("<><件名>が<hello><を含む>時 <移動><" & ROOTPATH & "\acc1\保存>", ReadSjis("acc1\sort.txt")(0))
+    End Sub
 End Class

@@ -358,4 +358,57 @@ Public Class IssueJ2Tests
         Assert.Equal("署名", ReadSjis("acc1\signature.txt")(0))
         Assert.Equal("<><件名>が<hello><を含む>時 <移動><" & ROOTPATH & "\acc1\保存>", ReadSjis("acc1\sort.txt")(0))
     End Sub
+
+    ''' <summary>Starts the CUPS scheduler (its PDF printer is the host's default) when it is not running.</summary>
+    Private Shared Sub EnsurePrinter()
+        Dim running As Func(Of Boolean) =
+            Function()
+                Dim p = Process.Start(New ProcessStartInfo("lpstat", "-r") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                Dim o = p.StandardOutput.ReadToEnd()
+                p.WaitForExit()
+                Return o.Contains("scheduler is running")
+            End Function
+        If Not running() Then Process.Start("cupsd").WaitForExit()
+        WaitFor(running)
+    End Sub
+
+    ''' <summary>All controls of a window, nested ones too.</summary>
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    <Fact>
+    Public Sub PageSetupReachesPrintPreviewPages()
+        App.Fresh()
+        EnsurePrinter()
+        Dim pages As New List(Of Boolean)
+        Try
+            RunUI(
+                Sub()
+                    Dim main = StartMain()
+                    NewAccount(main, "acc1")
+                    PutMail("acc1", "Taro <taro@x.jp>", String.Join(vbCrLf, Enumerable.Range(1, 200).Select(Function(i) "line " & i)))
+                    SelectNode(main, "\acc1\受信")
+                    ' ページ設定: landscape.
+                    Dim setup = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic)
+                    GetType(App).GetMethod("WhenShown").MakeGenericMethod(setup).Invoke(Nothing, {New Action(Of Form)(
+                        Sub(f)
+                            AllControls(f).OfType(Of RadioButton).Single(Function(r) r.Text = "L&andscape").Checked = True
+                            AllControls(f).OfType(Of Button).Single(Function(b) b.Text = "OK").PerformClick()
+                        End Sub)})
+                    main.ページ設定SToolStripMenuItem.PerformClick()
+                    Pump()
+                    ' 印刷プレビュー renders every page of the mail, then is closed.
+                    AddHandler main.PrintDocument1.PrintPage, Sub(o, e) pages.Add(e.PageSettings.Landscape)
+                    WhenShown(Of PrintPreviewDialog)(Sub(f) f.Close())
+                    main.印刷プレビューVToolStripMenuItem.PerformClick()
+                    Pump()
+                End Sub)
+        Finally
+            PAGESETTING.Landscape = False
+        End Try
+        Assert.Empty(Boxes)
+        Assert.True(pages.Count > 1, pages.Count.ToString)
+        Assert.All(pages, Sub(l) Assert.True(l))
+    End Sub
 End Class

@@ -400,7 +400,13 @@ Public Class IssueJ2Tests
                     Pump()
                     ' 印刷プレビュー renders every page of the mail, then is closed.
                     AddHandler main.PrintDocument1.PrintPage, Sub(o, e) pages.Add(e.PageSettings.Landscape)
-                    WhenShown(Of PrintPreviewDialog)(Sub(f) f.Close())
+                    WhenShown(Of PrintPreviewDialog)(Sub(f)
+                                                         Dim until = Now.AddSeconds(10)
+                                                         Do While pages.Count = 0 AndAlso Now < until
+                                                             Pump(50)
+                                                         Loop
+                                                         f.Close()
+                                                     End Sub)
                     main.印刷プレビューVToolStripMenuItem.PerformClick()
                     Pump()
                 End Sub)

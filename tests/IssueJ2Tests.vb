@@ -417,4 +417,73 @@ Public Class IssueJ2Tests
         Assert.True(pages.Count > 1, pages.Count.ToString)
         Assert.All(pages, Sub(l) Assert.True(l))
     End Sub
+
+    Private Shared Sub Key(c As Control, k As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New KeyEventArgs(k)})
+        Pump()
+    End Sub
+
+    <Fact>
+    Public Sub TextToolsFindEditAndOpenUrl()
+        App.Fresh()
+        Dim url As String = Nothing
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMail("acc1", "Taro <taro@x.jp>", "Find me, then find again" & vbCrLf & "see http://example.com/a?b=1 now")
+                SelectNode(main, "\acc1\受信")
+                Dim txt = main.txtMain1
+                ' 文字列検索 (frmFind2): the first hit, then the next one; Ctrl+F opens it too.
+                main.文字列検索FToolStripMenuItem.PerformClick()
+                Pump()
+                Dim find = OpenForm(Of frmFind2)()
+                find.txtFind.Text = "find"
+                find.btnFind.PerformClick()
+                Assert.Equal({0, 4}, {txt.SelectionStart, txt.SelectionLength})
+                find.btnFind.PerformClick()
+                Assert.Equal(14, txt.SelectionStart)
+                Key(txt, Keys.Control Or Keys.F)
+                Assert.Equal(2, Application.OpenForms.OfType(Of frmFind2).Count)
+
+                ' コピー, 削除, 貼り付け, 切り取り on the text.
+                txt.Select(0, 5)
+                main.コピーCToolStripMenuItem.PerformClick()
+                main.削除DToolStripMenuItem2.PerformClick()
+                Assert.StartsWith("me,", txt.Text)
+                main.貼り付けPToolStripMenuItem.PerformClick()
+                Assert.StartsWith("Find me,", txt.Text)
+                txt.Select(0, 5)
+                main.切り取りTToolStripMenuItem.PerformClick()
+                Assert.StartsWith("me,", txt.Text)
+                Assert.Equal("Find ", Clipboard.GetText())
+
+                ' Right-click on the URL shows ブラウザで開く; frmAlertB shows the URL, Yes hands it to the shell.
+                Dim p = txt.GetPositionFromCharIndex(txt.Text.IndexOf("example"))
+                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                    txt, {New MouseEventArgs(MouseButtons.Right, 1, p.X + 2, p.Y + 2, 0)})
+                Assert.True(main.tsmURL.Available)
+                WhenShown(Of frmAlertB)(Sub(f)
+                                            url = f.txtURL.Text
+                                            f.btnYes.PerformClick()
+                                        End Sub)
+                main.tsmURL.PerformClick()
+                Pump()
+
+                ' The compose window's find (frmFind) by Ctrl+F.
+                main.新規メール作成NToolStripMenuItem.PerformClick()
+                Pump()
+                Dim compose = OpenForm(Of frmNewMail)()
+                compose.txtMain.Text = "abc abc"
+                Key(compose.txtMain, Keys.Control Or Keys.F)
+                Dim find2 = OpenForm(Of frmFind)()
+                find2.txtFind.Text = "abc"
+                find2.btnFind.PerformClick()
+                find2.btnFind.PerformClick()
+                Assert.Equal({4, 3}, {compose.txtMain.SelectionStart, compose.txtMain.SelectionLength})
+            End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal("http://example.com/a?b=1", url)
+        Assert.Equal({url}, Shelled())
+    End Sub
 End Class

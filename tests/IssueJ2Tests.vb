@@ -486,4 +486,17 @@ Public Class IssueJ2Tests
         Assert.Equal("http://example.com/a?b=1", url)
         Assert.Equal({url}, Shelled())
     End Sub
+
+    <Fact>
+    Public Sub HelpHandsHelpFileToShell()
+        App.Fresh()
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                main.ヘルプの表示VToolStripMenuItem.PerformClick()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        Assert.Equal({Root & "/help.chm"}, Shelled())
+    End Sub
 End Class

@@ -359,19 +359,6 @@ Public Class IssueJ2Tests
         Assert.Equal("<><件名>が<hello><を含む>時 <移動><" & ROOTPATH & "\acc1\保存>", ReadSjis("acc1\sort.txt")(0))
     End Sub
 
-    ''' <summary>Starts the CUPS scheduler (its PDF printer is the host's default) when it is not running.</summary>
-    Private Shared Sub EnsurePrinter()
-        Dim running As Func(Of Boolean) =
-            Function()
-                Dim p = Process.Start(New ProcessStartInfo("lpstat", "-r") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                Dim o = p.StandardOutput.ReadToEnd()
-                p.WaitForExit()
-                Return o.Contains("scheduler is running")
-            End Function
-        If Not running() Then Process.Start("cupsd").WaitForExit()
-        WaitFor(running)
-    End Sub
-
     ''' <summary>All controls of a window, nested ones too.</summary>
     Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
@@ -380,7 +367,6 @@ Public Class IssueJ2Tests
     <Fact>
     Public Sub PageSetupReachesPrintPreviewPages()
         App.Fresh()
-        EnsurePrinter()
         Dim pages As New List(Of Boolean)
         Try
             RunUI(

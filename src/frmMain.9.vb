@@ -600,11 +600,11 @@ Partial Public Class frmMain
             Dim strNear As String = ""
 
             Do Until booPrevious = True And booNext = True
-                If intSelStart - intChar < 0 Then
+                If booPrevious = False AndAlso intSelStart - intChar < 0 Then
                     intStart = 0
                     booPrevious = True
                 End If
-                If intSelStart + intChar >= strTarget.Length Then
+                If booNext = False AndAlso intSelStart + intChar >= strTarget.Length Then
                     intEnd = strTarget.Length
                     booNext = True
                 End If

@@ -1,7 +1,7 @@
-' Issue J2: accounts, address book, settings, printing, text tools, tray, help, each as a user runs it.
+' Issue J2: accounts, address book, settings, print preview and page setup, text tools and help, each as a user runs it.
 Public Class IssueJ2Tests
 
-    ''' <summary>The account node of the tree, selected as a click would.</summary>
+    ''' <summary>The tree node at fullPath, selected as a click would.</summary>
     Private Shared Function SelectNode(main As frmMain, fullPath As String) As TreeNode
         Dim hit As TreeNode = Nothing
         Dim walk As Action(Of TreeNode) = Sub(n)
@@ -210,12 +210,9 @@ Public Class IssueJ2Tests
                 WhenShown(Of frmAddressMini)(
                     Sub(f)
                         f.dgvAddress.ClearSelection() : f.dgvAddress.Rows(0).Selected = True
-                        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                            Invoke(f.dgvAddress, {New KeyEventArgs(Keys.Enter)})
+                        Key(f.dgvAddress, Keys.Enter)
                     End Sub)
-                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(compose.txtCC, {New KeyEventArgs(Keys.Enter)})
-                Pump()
+                Key(compose.txtCC, Keys.Enter)
                 picked = {compose.txtAddress.Text, compose.txtCC.Text, compose.txtBCC.Text}
             End Sub)
         Assert.Empty(Boxes)

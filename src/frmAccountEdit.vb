@@ -333,7 +333,7 @@ Public Class frmAccountEdit
             retAccount = False
         End Try
 
-        ' Hidden rather than closed, so the caller can still read NewAccount and NewAccountName.
+        ' Close of a modal dialog only hides it, so the caller can still read NewAccount and NewAccountName.
         ' Validation failures exit earlier and keep the dialog open.
         Me.Close()
 

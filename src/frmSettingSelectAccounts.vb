@@ -8,7 +8,7 @@ Public Class frmSettingSelectAccounts
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
         ' "-1" marks cancel, unlike the "" of an empty OK.
         retAccounts = "-1"
-        ' Hide keeps the form so Accounts can still be read.
+        ' Close of a modal dialog keeps the form so Accounts can still be read.
         Me.Close()
     End Sub
 

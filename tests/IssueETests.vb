@@ -1,6 +1,7 @@
 ' Issue [E]: frmMain controls whose events reached no code. Each test starts the job from the
 ' control the user uses (menu item, toolbar button, timer, drag) and checks what it ends in.
 
+<Collection("mail")>
 Public Class IssueETests
 
     ''' <summary>The node under the root with the given path of texts.</summary>
@@ -153,38 +154,17 @@ Public Class IssueETests
     <Fact>
     Public Sub OperateServerMenuOpensServerWindow()
         App.Fresh()
-        ' A POP3 server with an empty mailbox: +OK to everything, LIST ends at once.
-        Dim pop As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
-        pop.Start()
-        Dim server As New Threading.Thread(
+        MailServers.Clear()
+        RunUI(
             Sub()
-                Try
-                    Using c = pop.AcceptTcpClient(), r As New StreamReader(c.GetStream()), w As New StreamWriter(c.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
-                        w.WriteLine("+OK ready")
-                        Do
-                            Dim l As String = r.ReadLine()
-                            If l Is Nothing Then Exit Do
-                            w.WriteLine(If(l.StartsWith("LIST"), "+OK" & vbCrLf & ".", "+OK"))
-                        Loop
-                    End Using
-                Catch
-                End Try
-            End Sub) With {.IsBackground = True}
-        server.Start()
-        Try
-            RunUI(
-                Sub()
-                    Dim main = Start(CStr(CType(pop.LocalEndpoint, System.Net.IPEndPoint).Port))
-                    Open(main, "受信")
-                    main.受信サーバー内を操作OToolStripMenuItem.PerformClick()
-                    Pump()
-                    Dim f = Application.OpenForms.OfType(Of frmServer).Single()
-                    Assert.True(f.Visible)
-                    f.Close()
-                End Sub)
-        Finally
-            pop.Stop()
-        End Try
+                Dim main = Start("11110")
+                Open(main, "受信")
+                main.受信サーバー内を操作OToolStripMenuItem.PerformClick()
+                Pump()
+                Dim f = Application.OpenForms.OfType(Of frmServer).Single()
+                Assert.True(f.Visible)
+                f.Close()
+            End Sub)
         Assert.Empty(Boxes)
     End Sub
 

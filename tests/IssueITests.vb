@@ -1,7 +1,7 @@
 ' Issue [I]: plain slips that gave a wrong result on good input. Each test goes through the
 ' program's own window, menu or receive path and fails without its mend.
-Imports System.Threading
 
+<Collection("mail")>
 Public Class IssueITests
 
     ''' <summary>
@@ -19,20 +19,21 @@ Public Class IssueITests
             "--BB" & vbCrLf & "Content-Type: text/plain; charset=us-ascii" & vbCrLf & vbCrLf & "see attached" & vbCrLf &
             "--BB" & vbCrLf & "Content-Type: application/zip; name=""data.zip""" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf &
             "Content-Disposition: attachment; filename=""data.zip""" & vbCrLf & vbCrLf & "UEsFBgAAAAAAAAAAAAAAAAAAAAAAAA==" & vbCrLf & "--BB--" & vbCrLf
-        Using pop As New Pop3Server(plain, zipped)
-            RunUI(
-                Sub()
-                    Dim main = StartMain()
-                    NewAccount(main, "acc1", popPort:=pop.Port.ToString)
-                    File.WriteAllLines(Path.Combine(Root, "acc1", "sort.txt"), {
-                        "<><件名>が<zzz><を含む>時<かつ><><差出人>が<a@x><を含む>時 <文字色変更><255-0-0>",
-                        "<><添付ファイル>が<.zip><を含まない>時 <背景色変更><0-0-255>"}, Encoding.GetEncoding("Shift_JIS"))
-                    main.treFolders.SelectedNode = AccountNode(main, "acc1").Nodes(0)
-                    main.tsbReceive.PerformClick()
-                    WaitFor(Function() File.Exists(IndexPath()) AndAlso File.ReadAllLines(IndexPath()).Count(Function(l) l <> "") = 2)
-                    WaitFor(Function() RECEIVINGSTATUS = 0)
-                End Sub)
-        End Using
+        MailServers.Clear()
+        MailServers.Put(plain)
+        MailServers.Put(zipped)
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1", popPort:="11110")
+                File.WriteAllLines(Path.Combine(Root, "acc1", "sort.txt"), {
+                    "<><件名>が<zzz><を含む>時<かつ><><差出人>が<a@x><を含む>時 <文字色変更><255-0-0>",
+                    "<><添付ファイル>が<.zip><を含まない>時 <背景色変更><0-0-255>"}, Encoding.GetEncoding("Shift_JIS"))
+                main.treFolders.SelectedNode = AccountNode(main, "acc1").Nodes(0)
+                main.tsbReceive.PerformClick()
+                WaitFor(Function() File.Exists(IndexPath()) AndAlso File.ReadAllLines(IndexPath()).Count(Function(l) l <> "") = 2)
+                WaitFor(Function() RECEIVINGSTATUS = 0)
+            End Sub)
         Dim rows = File.ReadAllLines(IndexPath(), Encoding.UTF8).Where(Function(l) l <> "").Select(Function(l) l.Split(","c)).ToList()
         Dim hello = rows.Single(Function(r) r(0).Trim() = "hello")
         Dim report = rows.Single(Function(r) r(0).Trim() = "zzz report")
@@ -203,64 +204,4 @@ Public Class IssueITests
         Return nm
     End Function
 
-    Private Shared Sub Run(cmd As String, args As String)
-        Using p = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(cmd, args) With {.UseShellExecute = False})
-            p.WaitForExit()
-        End Using
-    End Sub
-
-    ''' <summary>
-    ''' dovecot POP3 (NOTES.md recipe) on a free local port, user test / pass, serving the given
-    ''' mails from one Maildir. Disposing stops it by its master's process id.
-    ''' </summary>
-    Private NotInheritable Class Pop3Server
-        Implements IDisposable
-        Public ReadOnly Port As Integer
-        Private ReadOnly PvDir As String
-
-        Public Sub New(ParamArray mails() As String)
-            PvDir = Path.Combine(Path.GetTempPath(), "issueipop" & Guid.NewGuid().ToString("N"))
-            For Each d In {"cur", "new", "tmp", "run"}
-                Directory.CreateDirectory(Path.Combine(PvDir, If(d = "run", d, "Maildir/" & d)))
-            Next
-            For i = 0 To mails.Length - 1
-                File.WriteAllText(Path.Combine(PvDir, "Maildir/new", (i + 1) & ".M" & i & "P1.test"), mails(i).Replace(vbCrLf, vbLf))
-            Next
-            Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-            l.Start()
-            Port = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-            l.Stop()
-            File.WriteAllText(Path.Combine(PvDir, "passwd"), "test:{PLAIN}pass" & vbLf)
-            File.WriteAllText(Path.Combine(PvDir, "dovecot.conf"), String.Join(vbLf, {
-                "protocols = pop3", "listen = 127.0.0.1", "ssl = no", "disable_plaintext_auth = no",
-                "first_valid_uid = 1", "first_valid_gid = 1",
-                "base_dir = " & PvDir & "/run", "state_dir = " & PvDir & "/run", "log_path = " & PvDir & "/dovecot.log",
-                "passdb {", "driver = passwd-file", "args = " & PvDir & "/passwd", "}",
-                "userdb {", "driver = static", "args = uid=mail gid=mail home=" & PvDir, "}",
-                "mail_location = maildir:" & PvDir & "/Maildir",
-                "service pop3-login {", "inet_listener pop3 {", "port = " & Port, "}", "}",
-                "service imap-login {", "inet_listener imap {", "port = 0", "}", "}"}) & vbLf)
-            Run("chown", "-R mail:mail " & PvDir & "/Maildir")
-            Run("dovecot", "-c " & PvDir & "/dovecot.conf")
-            Dim until = Now.AddSeconds(10)
-            Do
-                Try
-                    Using c As New Net.Sockets.TcpClient("127.0.0.1", Port)
-                    End Using
-                    Exit Do
-                Catch When Now < until
-                    Thread.Sleep(100)
-                End Try
-            Loop
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Run("kill", File.ReadAllText(Path.Combine(PvDir, "run/master.pid")).Trim())
-            Thread.Sleep(500)
-            Try
-                Directory.Delete(PvDir, True)
-            Catch
-            End Try
-        End Sub
-    End Class
 End Class

@@ -421,7 +421,9 @@ Partial Public Class frmMain
     Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Not IsNothing(treFolders.SelectedNode) Then PvLastFolder = treFolders.SelectedNode.FullPath
         If Me.WindowState = FormWindowState.Minimized Then  '最小化ならば
-            If Not MINIMIZE Then
+            ' ShowInTaskbar is False while the window sits in the tray, so the Resize raised by
+            ' minimizing it again (below) does not make a second tray icon.
+            If Not MINIMIZE And ShowInTaskbar Then
                 ' The window goes to the tray only when no account is being received, because
                 ' saving the folder file and clearing the grid during a receive would act on a
                 ' half-filled list.
@@ -452,6 +454,10 @@ Partial Public Class frmMain
                     Me.ShowInTaskbar = False
                     PvLoading = False
                     Me.Activate()
+                    ' Mono maps the recreated window in Normal state (Windows keeps it minimized),
+                    ' so it is minimized again once the new handle is up. Restoring it then raises
+                    ' Resize from Minimized, which calls NotifyBack.
+                    Me.BeginInvoke(Sub() Me.WindowState = FormWindowState.Minimized)
                 End If
             End If
         Else

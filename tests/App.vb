@@ -35,6 +35,9 @@ Public Module App
             File.Copy(f, Path.Combine(Root, Path.GetFileName(f)), True)
         Next
         File.Delete(ShellLog)
+        ' Mono's file dialog opens on the folder it used last, or else on ~/Desktop, and stops with a
+        ' message box when that folder does not exist (a new machine has none).
+        Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Desktop"))
         If Not File.Exists(Path.Combine(Root, "fakebin", "xdg-open")) Then
             Directory.CreateDirectory(Path.Combine(Root, "fakebin"))
             File.WriteAllText(Path.Combine(Root, "fakebin", "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & ShellLog & """" & vbLf)

@@ -169,6 +169,15 @@ Friend Module IssueHMail
         Pump()
     End Sub
 
+    ''' <summary>Makes the local account acc1 and opens 操作>新規メール作成 on its receive folder.</summary>
+    Public Function LocalCompose(main As frmMain) As frmNewMail
+        LocalAccount(main)
+        main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
+        main.新規メール作成NToolStripMenuItem.PerformClick()
+        Pump()
+        Return Compose()
+    End Function
+
     ''' <summary>The compose window that 新規メール作成 (or reply/forward) opened.</summary>
     Public Function Compose() As frmNewMail
         Return Application.OpenForms.OfType(Of frmNewMail).Single(Function(f) f.Visible)
@@ -442,11 +451,7 @@ Public Class IssueHSendTests
         RunUI(
             Sub()
                 Dim main = StartMain()
-                LocalAccount(main)
-                main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
-                main.新規メール作成NToolStripMenuItem.PerformClick()
-                Pump()
-                Dim c = Compose()
+                Dim c = LocalCompose(main)
                 c.txtAddress.Text = "test@localhost,チーム"
                 c.txtCC.Text = "cc@example.com"
                 c.txtBCC.Text = "bcc@example.com"
@@ -556,11 +561,7 @@ Public Class IssueHSendTests
         RunUI(
             Sub()
                 Dim main = StartMain()
-                LocalAccount(main)
-                main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
-                main.新規メール作成NToolStripMenuItem.PerformClick()
-                Pump()
-                Dim c = Compose()
+                Dim c = LocalCompose(main)
                 c.txtAddress.Text = "someone@example.com"
                 c.txtSubject.Text = "下書き"
                 c.txtMain.Text = "途中まで"
@@ -585,11 +586,7 @@ Public Class IssueHSendTests
         RunUI(
             Sub()
                 Dim main = StartMain()
-                LocalAccount(main)
-                main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
-                main.新規メール作成NToolStripMenuItem.PerformClick()
-                Pump()
-                Dim c = Compose()
+                Dim c = LocalCompose(main)
                 c.txtAddress.Text = "test@localhost"
                 c.txtSubject.Text = "HTMLメール"
                 c.tsbType.PerformClick()

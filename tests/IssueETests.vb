@@ -157,7 +157,7 @@ Public Class IssueETests
         MailServers.Clear()
         RunUI(
             Sub()
-                Dim main = Start("11110")
+                Dim main = Start("1110")
                 Open(main, "受信")
                 main.受信サーバー内を操作OToolStripMenuItem.PerformClick()
                 Pump()

@@ -1,5 +1,5 @@
 ' Issue H: the mail jobs end to end against real local servers (tests/mailservers.sh: dovecot
-' POP3 on 127.0.0.1:11110, pop3s on localhost:11995, aiosmtpd SMTP on 127.0.0.1:11025 storing
+' POP3 on 127.0.0.1:1110, pop3s on localhost:1995, aiosmtpd SMTP on 127.0.0.1:2525 storing
 ' into the Maildir that dovecot serves for the user "test").
 
 ''' <summary>Starts the local mail servers once for every test of the "mail" collection.</summary>
@@ -117,16 +117,16 @@ Friend Module IssueHMail
     ''' <summary>An account on the local servers (plain POP3 unless ssl: then pop3s on localhost).</summary>
     Public Sub LocalAccount(main As frmMain, Optional name As String = "acc1", Optional ssl As Boolean = False, Optional pass As String = "pass")
         If Not ssl Then
-            NewAccount(main, name, popPort:="11110", smtpPort:="11025", pass:=pass)
+            NewAccount(main, name, popPort:="1110", smtpPort:="2525", pass:=pass)
             Return
         End If
         WhenShown(Of frmAccountNew)(
             Sub(f)
                 f.txtAccount.Text = name
                 f.txtSMTP.Text = "127.0.0.1"
-                f.txtSMTPPort.Text = "11025"
+                f.txtSMTPPort.Text = "2525"
                 f.txtPOP.Text = "localhost"
-                f.txtPOPPort.Text = "11995"
+                f.txtPOPPort.Text = "1995"
                 f.chkSSLr.Checked = True
                 f.txtPOPUser.Text = "test"
                 f.txtPOPPass.Text = pass

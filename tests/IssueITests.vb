@@ -25,7 +25,7 @@ Public Class IssueITests
         RunUI(
             Sub()
                 Dim main = StartMain()
-                NewAccount(main, "acc1", popPort:="11110")
+                NewAccount(main, "acc1", popPort:="1110")
                 File.WriteAllLines(Path.Combine(Root, "acc1", "sort.txt"), {
                     "<><件名>が<zzz><を含む>時<かつ><><差出人>が<a@x><を含む>時 <文字色変更><255-0-0>",
                     "<><添付ファイル>が<.zip><を含まない>時 <背景色変更><0-0-255>"}, Encoding.GetEncoding("Shift_JIS"))

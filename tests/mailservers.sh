@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Local mail servers for the tests and for trying the program, on 127.0.0.1 only:
-#   POP3  127.0.0.1:11110 (plain) and 127.0.0.1:11995 (pop3s)  dovecot-pop3d
-#   SMTP  127.0.0.1:11025                                       python3-aiosmtpd
+#   POP3  127.0.0.1:1110 (plain) and 127.0.0.1:1995 (pop3s)  dovecot-pop3d
+#   SMTP  127.0.0.1:2525                                       python3-aiosmtpd
 # One account: user "test", password "pass". SMTP stores every mail it takes into the Maildir
 # that dovecot serves for that user, so a sent mail can be received back.
 # The pop3s certificate is self-signed for "localhost" and made trusted for Mono with
@@ -17,9 +17,9 @@ set -euo pipefail
 
 cmd=${1:-}
 dir=${2:-/tmp/puffmailer-mail}
-POP3_PORT=11110
-POP3S_PORT=11995
-SMTP_PORT=11025
+POP3_PORT=1110
+POP3S_PORT=1995
+SMTP_PORT=2525
 
 wait_port() { # port up|down
     for _ in $(seq 100); do

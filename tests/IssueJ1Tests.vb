@@ -86,6 +86,13 @@ Public Class IssueJ1Tests
                 Press(dgv, Keys.Down)
                 Assert.Equal("テキスト版", main.txtMain1.Text.Trim())
                 Assert.Contains(main.lvwAttach.Items.Cast(Of ListViewItem), Function(i) i.Text.StartsWith("note.txt"))
+                ' The unread first row draws its ASCII sender in red with the shipped list font.
+                Using bmp As New Drawing.Bitmap(dgv.Width, dgv.Height)
+                    dgv.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, dgv.Width, dgv.Height))
+                    Dim r As Drawing.Rectangle = dgv.GetCellDisplayRectangle(1, 0, False)
+                    Assert.True(Enumerable.Range(r.X, r.Width).Any(Function(x) Enumerable.Range(r.Y, r.Height).Any(
+                        Function(y) bmp.GetPixel(x, y).R > 200 AndAlso bmp.GetPixel(x, y).G < 80)))
+                End Using
                 ' HTML mode: the alert is accepted and the HTML part goes to the preview.
                 WhenShown(Of frmAlertHTML)(Sub(f) f.btnYes.PerformClick())
                 main.tsbHTML.PerformClick()

@@ -237,7 +237,7 @@ Partial Public Class frmMain
         If PvCURRENTACCOUNT = "" Then MsgBox("アカウントが選択されていません。") : Exit Sub
         Dim editAccount As String = PvCURRENTACCOUNT
 
-        ' Needs a selected tree node; with none, reading FullPath throws.
+        ' A node is selected whenever an account is current (a new account selects its own).
         PvLastFolder = treFolders.SelectedNode.FullPath
         Dim newAcc As New frmAccountEdit(PvCURRENTACCOUNT)
         newAcc.ShowDialog()

@@ -410,6 +410,8 @@ Partial Public Class frmMain
             nn.Nodes.Add(New TreeNode(FOLDERSEND))
             nn.Nodes.Add(New TreeNode(FOLDERSAVE))
             nn.Nodes.Add(New TreeNode(FOLDERTRASH))
+            ' The new account's node is selected, as PvLastFolder says (Mono's tree selects none by itself).
+            Me.treFolders.SelectedNode = nn
 
             ' The tree is saved so the new account's folders are kept.
             SaveFolderFile(False)

@@ -169,10 +169,9 @@ Friend Module IssueHMail
         Pump()
     End Sub
 
-    ''' <summary>Makes the local account acc1 and opens 操作>新規メール作成 on its receive folder.</summary>
+    ''' <summary>Makes the local account acc1 and opens 操作>新規メール作成 at once, with no node clicked.</summary>
     Public Function LocalCompose(main As frmMain) As frmNewMail
         LocalAccount(main)
-        main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
         main.新規メール作成NToolStripMenuItem.PerformClick()
         Pump()
         Return Compose()
@@ -616,6 +615,8 @@ Public Class IssueHSendTests
                 Pump()
                 ReceiveNow(main)
                 CloseNewMessage()
+                main.treFolders.SelectedNode = Node(main, "acc1", FOLDERRECEIVE)
+                Pump()
                 SelectMail(main, "HTMLメール")
                 WhenShown(Of frmAlertHTML)(Sub(f) f.btnYes.PerformClick())
                 main.tsbHTML.PerformClick()

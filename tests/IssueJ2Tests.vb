@@ -47,7 +47,7 @@ Public Class IssueJ2Tests
                 WriteSettings(ENVFILE, "AutoReceiveAccounts", "acc1/")
                 File.WriteAllText(Path.Combine(Root, "acc1", "sort.txt"),
                                   "<><件名>が<x><を含む>時 <移動><" & ROOTPATH & "\acc1\受信>" & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
-                SelectNode(main, "\acc1\受信")
+                ' No node is clicked: the new account is the selected one.
                 WhenShown(Of frmAccountEdit)(Sub(f)
                                                  listed = f.lstReplyTo.Items(0)
                                                  f.txtAccount.Text = "acc2"

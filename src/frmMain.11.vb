@@ -91,6 +91,7 @@ Partial Public Class frmMain
             selectNode.Nodes.Insert(selectNode.Nodes.Count, newNode)
             tre1.SelectedNode.Remove()
             tre1.SelectedNode = newNode
+            GetSubfolders(newNode)
             SaveFolderFile(False)
 
         End If

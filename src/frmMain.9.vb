@@ -91,11 +91,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub tsbCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbCancel.Click
-        ' When no cancel is pending, a running receive is cancelled and its queue in RECEIVINGARR
-        ' is emptied. If a cancel is already pending, pressing again only clears the flag.
+        ' When no cancel is pending, a running receive (1) is cancelled, an error stop (2) is only
+        ' reset, and the queue in RECEIVINGARR is emptied. If a cancel is already pending,
+        ' pressing again only clears the flag.
         If CANCELED = False Then
             If RECEIVINGSTATUS <> 0 Then
-                CANCELED = True
+                If RECEIVINGSTATUS = 1 Then CANCELED = True
                 RECEIVINGSTATUS = 0
                 If PvTimerInterval > 0 Then
                     tbsUnder1.Text = "自動受信待機中..."

@@ -292,15 +292,19 @@ Public Class IssueETests
         RunUI(
             Sub()
                 Dim main = Start()
-                Directory.CreateDirectory(Path.Combine(Root, "acc1", "保存", "sub1"))
+                Directory.CreateDirectory(Path.Combine(Root, "acc1", "保存", "sub1", "child"))
                 IO.File.WriteAllText(Path.Combine(Root, "acc1", "保存", "sub1", "index.txt"), "")
-                Node(main, "acc1", "保存").Nodes.Add("sub1")
+                IO.File.WriteAllText(Path.Combine(Root, "acc1", "保存", "sub1", "child", "index.txt"), "")
+                Node(main, "acc1", "保存").Nodes.Add("sub1").Nodes.Add("child")
                 main.treFolders.ExpandAll()
                 Open(main, "受信")
                 DragTo(main.treFolders, Node(main, "acc1", "送信"),
                        Sub() Raise(main.treFolders, "OnItemDrag", New ItemDragEventArgs(MouseButtons.Left, Node(main, "acc1", "保存", "sub1"))))
                 WaitFor(Function() Directory.Exists(Path.Combine(Root, "acc1", "送信", "sub1")), 5)
                 Assert.Contains("\acc1\送信\sub1,0", ReadSjis("folders.txt"))
+                ' The moved folder keeps its subfolder, in the tree and in folders.txt.
+                Assert.NotNull(Node(main, "acc1", "送信", "sub1", "child"))
+                Assert.Contains("\acc1\送信\sub1\child,0", ReadSjis("folders.txt"))
             End Sub, 30)
     End Sub
 End Class

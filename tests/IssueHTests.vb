@@ -320,6 +320,33 @@ Public Class IssueHReceiveTests
     End Sub
 
     <Fact>
+    Public Sub ErrorResetLetsTheNextReceiveSaveMail()
+        App.Fresh()
+        MailServers.Clear()
+        ' Auto receive on (its timer far off), no receive at start.
+        WriteSettings(Path.Combine(Root, "env.txt"), "ReceiveTimer", "10")
+        WriteSettings(Path.Combine(Root, "env.txt"), "ReceiveLoad", "0")
+        Dim status As String = ""
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                LocalAccount(main)
+                ' No POP3 server on the account's port: an error stop.
+                WriteSettings(Path.Combine(Root, "acc1", "account.txt"), "POP3Port", "1111")
+                ReceiveNow(main)
+                Assert.StartsWith("自動受信エラー停止中", main.tbsUnder1.Text)
+                main.tsbCancel.PerformClick()
+                status = main.tbsUnder1.Text
+                WriteSettings(Path.Combine(Root, "acc1", "account.txt"), "POP3Port", "1110")
+                MailServers.Put(Mail(JisWord("リセット後"), "x"))
+                ReceiveNow(main)
+            End Sub)
+        Assert.StartsWith("自動受信待機中", status)
+        Assert.StartsWith("リセット後,", Index("acc1", FOLDERRECEIVE).Single())
+        Assert.StartsWith("受信サーバー接続エラー", Boxes.Single())
+    End Sub
+
+    <Fact>
     Public Sub ReceiveWithChosenCharset()
         App.Fresh()
         MailServers.Clear()

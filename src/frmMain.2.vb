@@ -22,6 +22,9 @@ Partial Public Class frmMain
         Dim arYProcess() As Process
         Dim fmPass As frmPass
 
+        ' Mono raises Load again when NotifyBack's ShowInTaskbar recreates the window; Windows
+        ' raises it once.
+        If RecreatingHandle Then Exit Sub
         PvLoading = True
         ROOTPATH = My.Application.Info.DirectoryPath
         BLANKPATH = ROOTPATH & "\blank.html"

@@ -496,6 +496,9 @@ Partial Public Class frmMain
         Else
             Me.WindowState = FormWindowState.Normal
         End If
+        ' Under Mono, Resize follows a restore set here only if the state is read back before the
+        ' window manager restores the window (Windows raises it at once).
+        Dim stateNow As FormWindowState = Me.WindowState
     End Sub
     Private Sub PvNotifyIcon_MouseDown(sender As Object, e As MouseEventArgs)
         ' Only a left press restores the window. A right press leaves menuNotify to open.
@@ -507,6 +510,7 @@ Partial Public Class frmMain
             Else
                 Me.WindowState = FormWindowState.Normal
             End If
+            Dim stateNow As FormWindowState = Me.WindowState   ' read back for Mono, as on a double-click
         End If
     End Sub
     Private Sub 開くOToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles 開くOToolStripMenuItem3.Click
@@ -517,6 +521,7 @@ Partial Public Class frmMain
         Else
             Me.WindowState = FormWindowState.Normal
         End If
+        Dim stateNow As FormWindowState = Me.WindowState   ' read back for Mono, as on a double-click
     End Sub
     Private Sub 終了ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 終了ToolStripMenuItem.Click, 終了XToolStripMenuItem.Click
         Me.Close()

@@ -17,6 +17,8 @@ Public Class frmNewMessage
             Else
                 frmMain.WindowState = FormWindowState.Normal
             End If
+            ' Mono raises the restore's Resize only if the state is read back (see frmMain PvNotifyIcon_DoubleClick).
+            Dim stateNow As FormWindowState = frmMain.WindowState
         Else
             frmMain.NotifyBack()
         End If

@@ -89,6 +89,7 @@ Public Module App
                 Next
             End Sub)
         t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
         If Not t.Join(seconds * 1000) Then
             t.Abort()

@@ -11,22 +11,29 @@ Public Class TrayTests
             RunUI(
                 Sub()
                     Dim main = StartMain()
+                    NewAccount(main, "acc1")
                     Dim icon = Function() CType(GetType(frmMain).GetField("PvNotifyIcon", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(main), NotifyIcon)
-                    Dim oldRoot As TreeNode = main.treFolders.Nodes(0), rootPath As String = oldRoot.FullPath
-                    main.WindowState = FormWindowState.Minimized
-                    WaitFor(Function() icon() IsNot Nothing AndAlso Not main.ShowInTaskbar, 10)
-                    Pump(1000)
-                    Assert.True(icon().Visible)
-                    Assert.Equal(FormWindowState.Minimized, main.WindowState)
+                    For Each folder As String In {"new1", "new2"}
+                        ' Iconified through the window manager, as its minimise button does (WindowState is
+                        ' not read here: reading it is not the user's path under Mono).
+                        Diagnostics.Process.Start("xdotool", "search --name ""^PuffMailer"" windowminimize").WaitForExit()
+                        WaitFor(Function() icon() IsNot Nothing AndAlso icon().Visible AndAlso Not main.ShowInTaskbar, 10)
+                        Dim oldRoot As TreeNode = main.treFolders.Nodes(0)
+                        Directory.CreateDirectory(Path.Combine(Root, "acc1", "保存", folder))
+                        File.WriteAllText(Path.Combine(Root, "acc1", "保存", folder, "index.txt"), "")
+                        File.AppendAllText(Path.Combine(Root, "folders.txt"), "\acc1\保存\" & folder & ",0" & vbCrLf, Encoding.GetEncoding("Shift_JIS"))
 
-                    main.開くOToolStripMenuItem3.PerformClick()
-                    WaitFor(Function() main.WindowState = FormWindowState.Normal AndAlso main.ShowInTaskbar, 10)
-                    ' NotifyBack rebuilt the tree (a new root node) from folders.txt.
-                    Assert.NotSame(oldRoot, main.treFolders.Nodes(0))
-                    Assert.Equal(rootPath, main.treFolders.Nodes(0).FullPath)
+                        main.開くOToolStripMenuItem3.PerformClick()
+                        WaitFor(Function() main.ShowInTaskbar, 10)
+                        ' NotifyBack rebuilt the tree from folders.txt and kept the selected folder.
+                        Assert.NotSame(oldRoot, main.treFolders.Nodes(0))
+                        Assert.Equal(folder, main.treFolders.Nodes(0).Nodes(0).Nodes(2).LastNode.Text)
+                        Assert.Equal("\acc1", main.treFolders.SelectedNode.FullPath)
+                    Next
                 End Sub)
         Finally
             wm.Kill()
         End Try
+        Assert.Empty(Boxes)
     End Sub
 End Class

@@ -42,6 +42,15 @@ Public Class frmNewMail
 
     End Sub
 
+    Private Sub frmNewMail_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        ' Mono (X11) does not restack a window that is not mapped, such as an AutoSize label with no
+        ' text; next to txtMain that leaves txtMain under webMain1 though Controls puts it first.
+        ' Raise every control, last first, so the stacking is the order of Controls again.
+        For Each c As Control In Controls.Cast(Of Control).Reverse().ToArray()
+            c.BringToFront()
+        Next
+    End Sub
+
     Private Sub frmNewMail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Dim strFileDef As String
@@ -1184,7 +1193,8 @@ Public Class frmNewMail
             et = Nothing
 
             If PvHTML = True Then
-                mail.Body = txtMain.Text.Replace(vbCrLf, "<BR>" & vbCrLf)
+                ' Mono's TextBox gives a lone LF for Enter, Windows CRLF; each becomes a <BR>.
+                mail.Body = txtMain.Text.Replace(vbCrLf, vbLf).Replace(vbLf, "<BR>" & vbCrLf)
             Else
 
                 mail.Body = txtMain.Text

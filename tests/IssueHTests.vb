@@ -177,6 +177,18 @@ Friend Module IssueHMail
         Return Compose()
     End Function
 
+    ''' <summary>
+    ''' Clicks into the middle of the compose window's body with the real mouse and types with the
+    ''' real keyboard (xdotool: "type text", "key Return"), as a user does.
+    ''' </summary>
+    Public Sub TypeInBody(c As frmNewMail, ParamArray keys() As String)
+        Dim p As Drawing.Point = c.txtMain.PointToScreen(New Drawing.Point(c.txtMain.Width \ 2, c.txtMain.Height \ 2))
+        For Each k As String In {"mousemove " & p.X & " " & p.Y, "click 1"}.Concat(keys)
+            System.Diagnostics.Process.Start("xdotool", k).WaitForExit()
+            Pump(100)
+        Next
+    End Sub
+
     ''' <summary>The compose window that 新規メール作成 (or reply/forward) opened.</summary>
     Public Function Compose() As frmNewMail
         Return Application.OpenForms.OfType(Of frmNewMail).Single(Function(f) f.Visible)
@@ -537,6 +549,7 @@ Public Class IssueHSendTests
                 main.tsbRe.PerformClick()
                 Pump()
                 Dim c = Compose()
+                TypeInBody(c, "key ctrl+Home", "type OK")
                 reply = {c.txtAddress.Text, c.txtCC.Text, c.txtSubject.Text, c.txtMain.Text, CStr(c.lvwAttach.Items.Count)}
                 c.tsbSend.PerformClick()
                 Pump()
@@ -562,6 +575,7 @@ Public Class IssueHSendTests
         Assert.Contains("<boss@example.com>", reply(0))
         Assert.Equal("", reply(1))
         Assert.Equal("Re:打ち合わせ", reply(2))
+        Assert.StartsWith("OK", reply(3))
         Assert.Contains(">明日十時です", reply(3))
         Assert.Equal("0", reply(4))
         Assert.Contains("<boss@example.com>", replyAll(0))
@@ -638,6 +652,8 @@ Public Class IssueHSendTests
                     End Sub)
                 tags.btnF.PerformClick()
                 Pump()
+                ' Two more lines typed with Enter into the body.
+                TypeInBody(c, "key ctrl+End", "key Return", "type two", "key Return", "type three")
                 c.tsbSend.PerformClick()
                 Pump()
                 ReceiveNow(main)
@@ -651,7 +667,8 @@ Public Class IssueHSendTests
                 Dim web = CType(main.Controls.Find("webMain1", True).Single(), Microsoft.Web.WebView2.WinForms.WebView2)
                 preview = web.Controls(0).Text
             End Sub)
-        Assert.Contains("<FONT face=""" & font & """><A href=""http://example.jp/"">案内</A></FONT>", preview)
+        Assert.Contains("<FONT face=""" & font & """><A href=""http://example.jp/"">案内</A></FONT><BR>", preview)
+        Assert.Equal(2, preview.Split({"<BR>"}, StringSplitOptions.None).Length - 1)
         Assert.Empty(Boxes)
     End Sub
 End Class

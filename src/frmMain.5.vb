@@ -139,8 +139,10 @@ Partial Public Class frmMain
                 txtMain1.Font = New Font(strFontMain, CSng(strFontSizeMain))
                 lvwAttach.Font = New Font(strFontAttach, CSng(strFontSizeAttach))
                 dgvMain.Font = New Font(strFontList, CSng(strFontSizeList))
-                ' Mono draws no text in a cell whose line is taller than the cell (Windows clips it),
-                ' so the rows are made tall enough for the list font; 21 is the designer's height.
+                ' Mono's cells keep the grid's first font, and Mono draws no text in a cell whose line is
+                ' taller than the cell (Windows clips it); the cells get the list font and rows tall
+                ' enough for it (21 is the designer's height).
+                dgvMain.DefaultCellStyle.Font = dgvMain.Font
                 dgvMain.RowTemplate.Height = Math.Max(21, dgvMain.Font.Height + 4)
             Catch ex As Exception
                 MsgBox("環境ファイル(env.txt) フォント設定エラー" + vbCrLf + ex.Message)
@@ -300,6 +302,7 @@ Partial Public Class frmMain
                 txtMain1.Font = New Font(strFontMain, CSng(strFontSizeMain))
                 lvwAttach.Font = New Font(strFontAttach, CSng(strFontSizeAttach))
                 dgvMain.Font = New Font(strFontList, CSng(strFontSizeList))
+                dgvMain.DefaultCellStyle.Font = dgvMain.Font
                 dgvMain.RowTemplate.Height = Math.Max(21, dgvMain.Font.Height + 4)
             Catch ex As Exception
                 MsgBox("環境ファイル(env.txt)設定-フォント設定" + vbCrLf + ex.Message)

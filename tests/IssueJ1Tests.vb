@@ -109,6 +109,11 @@ Public Class IssueJ1Tests
                 Pump()
                 Assert.Equal("1", CStr(dgv.Rows(1).Cells("clmNew").Value))
                 Assert.Equal(Drawing.Color.FromArgb(255, 255, 0).ToArgb, dgv.Rows(1).Cells(0).Style.BackColor.ToArgb)
+                ' Read again from index.txt, the read row is drawn plain in the list font.
+                main.treFolders.SelectedNode = Node(main, "\acc1")
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信")
+                Pump()
+                Assert.Equal(dgv.Font, dgv.Rows(1).Cells(1).InheritedStyle.Font)
             End Sub)
         Assert.Empty(Boxes)
         Dim line = Index("\acc1\受信").Single(Function(l) l(4) = names(1))

@@ -183,7 +183,9 @@ Friend Module IssueHMail
     ''' </summary>
     Public Sub TypeInBody(c As frmNewMail, ParamArray keys() As String)
         Dim p As Drawing.Point = c.txtMain.PointToScreen(New Drawing.Point(c.txtMain.Width \ 2, c.txtMain.Height \ 2))
-        For Each k As String In {"mousemove " & p.X & " " & p.Y, "click 1"}.Concat(keys)
+        ' The window gets the keyboard focus itself: a window manager that a test started and ended
+        ' (the tray test) can leave the display with no focus.
+        For Each k As String In {"mousemove " & p.X & " " & p.Y, "click 1", "windowfocus " & c.Handle.ToInt64}.Concat(keys)
             System.Diagnostics.Process.Start("xdotool", k).WaitForExit()
             Pump(100)
         Next

@@ -1138,4 +1138,16 @@ Module Module1
         Forward = 2
     End Enum
 
+
+    ''' <summary>
+    ''' Page units for printing text. One unit stays 1/100 inch (0.72 point), as Display means on a
+    ''' printer. Mono's printer Graphics (a 72-dpi PostScript page) places and sizes text without the
+    ''' Display scaling but clips it to the scaled box, so lines that MeasureString counted were lost
+    ''' at each page end; in points the two agree. Mono keeps one Graphics for all pages, so the
+    ''' matrix is set, not multiplied.
+    ''' </summary>
+    Public Sub SetPrintPoints(ByVal g As Graphics)
+        g.PageUnit = GraphicsUnit.Point
+        g.Transform = New System.Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+    End Sub
 End Module

@@ -170,12 +170,7 @@ Partial Public Class frmMain
         ' The height is one font line shorter than the margin box, so MeasureString stops before a
         ' line that would be cut off at the bottom edge.
         Dim size As New SizeF(e.MarginBounds.Width, e.MarginBounds.Height - font.GetHeight(e.Graphics))
-        ' One unit stays 1/100 inch (0.72 point), as Display means on a printer. Mono's printer Graphics
-        ' (a 72-dpi PostScript page) places and sizes text without the Display scaling but clips it to the
-        ' scaled box, so lines that MeasureString counted were lost at each page end; in points the two
-        ' agree. Mono keeps one Graphics for all pages, so the matrix is set, not multiplied.
-        e.Graphics.PageUnit = GraphicsUnit.Point
-        e.Graphics.Transform = New System.Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        SetPrintPoints(e.Graphics)
         e.Graphics.MeasureString(PvAllString, font, size, format, charsFitted, linesPerPage)
         strPrint = PvAllString.Substring(0, charsFitted)
         e.Graphics.DrawString(strPrint, font, Brushes.Black, rect, format)

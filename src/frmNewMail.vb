@@ -2291,12 +2291,7 @@ Public Class frmNewMail
         'ページの幅と高さを取得
         Dim szArea As SizeF = New SizeF(e.MarginBounds.Width, _
             e.MarginBounds.Height - myFont.GetHeight(e.Graphics))
-        ' One unit stays 1/100 inch (0.72 point), as Display means on a printer. Mono's printer Graphics
-        ' (a 72-dpi PostScript page) places and sizes text without the Display scaling but clips it to the
-        ' scaled box, so lines that MeasureString counted were lost at each page end; in points the two
-        ' agree. Mono keeps one Graphics for all pages, so the matrix is set, not multiplied.
-        e.Graphics.PageUnit = GraphicsUnit.Point
-        e.Graphics.Transform = New System.Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+        SetPrintPoints(e.Graphics)
         '指定した書式で、ここに収まる最大の行数を求める
         e.Graphics.MeasureString(PvAllString, myFont, _
             szArea, sf, _

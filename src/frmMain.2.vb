@@ -15,6 +15,8 @@ Partial Public Class frmMain
 
     Public Sub New()
         InitializeComponent()
+        ' Mono's TextBox has a menu of its own, which it shows ahead of cmnText; Windows' has none.
+        txtMain1.ContextMenu = Nothing
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

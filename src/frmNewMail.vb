@@ -25,6 +25,8 @@ Public Class frmNewMail
         InitializeComponent()
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
+        ' Mono's TextBox has a menu of its own, which it shows ahead of cmnText; Windows' has none.
+        txtMain.ContextMenu = Nothing
         PvFilePath = strFilePath
         PvFileName = Path.GetFileName(PvFilePath).ToString()
 

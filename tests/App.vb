@@ -131,6 +131,14 @@ Public Module App
         Loop While Now < until
     End Sub
 
+    ''' <summary>Runs each xdotool command (the real mouse and keyboard) and lets the program take it.</summary>
+    Public Sub Xdo(ParamArray commands() As String)
+        For Each k As String In commands
+            System.Diagnostics.Process.Start("xdotool", k).WaitForExit()
+            Pump(100)
+        Next
+    End Sub
+
     ''' <summary>Pumps until cond holds; fails after seconds.</summary>
     Public Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 30)
         Dim until As Date = Now.AddSeconds(seconds)

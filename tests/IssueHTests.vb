@@ -185,10 +185,7 @@ Friend Module IssueHMail
         Dim p As Drawing.Point = c.txtMain.PointToScreen(New Drawing.Point(c.txtMain.Width \ 2, c.txtMain.Height \ 2))
         ' The window gets the keyboard focus itself: a window manager that a test started and ended
         ' (the tray test) can leave the display with no focus.
-        For Each k As String In {"mousemove " & p.X & " " & p.Y, "click 1", "windowfocus " & c.Handle.ToInt64}.Concat(keys)
-            System.Diagnostics.Process.Start("xdotool", k).WaitForExit()
-            Pump(100)
-        Next
+        Xdo({"mousemove " & p.X & " " & p.Y, "click 1", "windowfocus " & c.Handle.ToInt64}.Concat(keys).ToArray())
     End Sub
 
     ''' <summary>The compose window that 新規メール作成 (or reply/forward) opened.</summary>

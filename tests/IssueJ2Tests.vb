@@ -417,6 +417,19 @@ Public Class IssueJ2Tests
                 PutMail("acc1", "Taro <taro@x.jp>", "Find me, then find again" & vbCrLf & "see http://example.com/a?b=1 now")
                 SelectNode(main, "\acc1\受信")
                 Dim txt = main.txtMain1
+                ' A click on the URL, then a right-click there, opens cmnText with ブラウザで開く (the real
+                ' mouse); frmAlertB shows the URL, Yes hands it to the shell.
+                Dim p = txt.PointToScreen(txt.GetPositionFromCharIndex(txt.Text.IndexOf("example")))
+                Xdo("mousemove " & p.X + 2 & " " & p.Y + 4, "click 1", "click 3")
+                WaitFor(Function() main.cmnText.Visible, 5)
+                Assert.True(main.tsmURL.Available)
+                WhenShown(Of frmAlertB)(Sub(f)
+                                            url = f.txtURL.Text
+                                            f.btnYes.PerformClick()
+                                        End Sub)
+                Dim item = main.cmnText.PointToScreen(New Drawing.Point(main.tsmURL.Bounds.X + 20, main.tsmURL.Bounds.Y + main.tsmURL.Height \ 2))
+                Xdo("mousemove " & item.X & " " & item.Y, "click 1")
+                Pump()
                 ' 文字列検索 (frmFind2): the first hit, then the next one; Ctrl+F opens it too.
                 main.文字列検索FToolStripMenuItem.PerformClick()
                 Pump()
@@ -441,23 +454,16 @@ Public Class IssueJ2Tests
                 Assert.StartsWith("me,", txt.Text)
                 Assert.Equal("Find ", Clipboard.GetText())
 
-                ' Right-click on the URL shows ブラウザで開く; frmAlertB shows the URL, Yes hands it to the shell.
-                Dim p = txt.GetPositionFromCharIndex(txt.Text.IndexOf("example"))
-                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
-                    txt, {New MouseEventArgs(MouseButtons.Right, 1, p.X + 2, p.Y + 2, 0)})
-                Assert.True(main.tsmURL.Available)
-                WhenShown(Of frmAlertB)(Sub(f)
-                                            url = f.txtURL.Text
-                                            f.btnYes.PerformClick()
-                                        End Sub)
-                main.tsmURL.PerformClick()
-                Pump()
-
                 ' The compose window's find (frmFind) by Ctrl+F.
                 main.新規メール作成NToolStripMenuItem.PerformClick()
                 Pump()
                 Dim compose = OpenForm(Of frmNewMail)()
                 compose.txtMain.Text = "abc abc"
+                ' A right-click in the compose body opens its cmnText.
+                p = compose.txtMain.PointToScreen(New Drawing.Point(20, 5))
+                Xdo("mousemove " & p.X & " " & p.Y, "click 3")
+                WaitFor(Function() compose.cmnText.Visible, 5)
+                compose.cmnText.Close()
                 Key(compose.txtMain, Keys.Control Or Keys.F)
                 Dim find2 = OpenForm(Of frmFind)()
                 find2.txtFind.Text = "abc"

@@ -59,6 +59,9 @@ Partial Public Class frmMain
         Try
             PrintDocument1.DefaultPageSettings = PAGESETTING  'ページ設定
             PrintDialog1.Document = PrintDocument1
+            ' The controller Windows prints with by default; Mono's preview leaves its own preview
+            ' controller behind, which would take this print too.
+            PrintDocument1.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
             If Me.PrintDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 Dim sbd As New StringBuilder
                 For Each row As DataGridViewRow In dgvMain.SelectedRows

@@ -127,6 +127,9 @@ Partial Public Class frmMain
         ' chosen in page setup.
         PrintDocument1.DefaultPageSettings = PAGESETTING
         PrintDialog1.Document = PrintDocument1
+        ' Mono's preview keeps a controller that a print left (so it would print) and leaves its
+        ' own one behind; with none set it takes its own, as Windows' preview always does.
+        PrintDocument1.PrintController = Nothing
 
 
         Dim m_prnStr As New System.Text.StringBuilder

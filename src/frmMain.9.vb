@@ -547,11 +547,13 @@ Partial Public Class frmMain
         If e.Button = Windows.Forms.MouseButtons.Right Then
 
             Dim intIndex As Integer = txtMain1.GetCharIndexFromPosition(New Point(e.X, e.Y))
+            ' Read before Focus: Mono selects the whole text when the box takes the focus.
+            Dim intSelLength As Integer = txtMain1.SelectionLength
             txtMain1.Focus()
             ' The caret moves to the click point only when nothing is selected, so an existing
             ' selection survives a right-click.
-            If txtMain1.SelectionLength <= 0 Then
-                txtMain1.SelectionStart = intIndex
+            If intSelLength <= 0 Then
+                txtMain1.Select(intIndex, 0)
             End If
 
 

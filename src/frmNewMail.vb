@@ -2054,12 +2054,14 @@ Public Class frmNewMail
 
             Dim I As Integer
             I = txtMain.GetCharIndexFromPosition(New Point(e.X, e.Y))
+            ' Read before Focus: Mono selects the whole text when the box takes the focus.
+            Dim intSelLength As Integer = txtMain.SelectionLength
 
             txtMain.Focus()
 
-            If txtMain.SelectionLength <= 0 Then
+            If intSelLength <= 0 Then
 
-                txtMain.SelectionStart = I
+                txtMain.Select(I, 0)
 
             End If
 

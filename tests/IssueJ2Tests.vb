@@ -417,10 +417,10 @@ Public Class IssueJ2Tests
                 PutMail("acc1", "Taro <taro@x.jp>", "Find me, then find again" & vbCrLf & "see http://example.com/a?b=1 now")
                 SelectNode(main, "\acc1\受信")
                 Dim txt = main.txtMain1
-                ' A click on the URL, then a right-click there, opens cmnText with ブラウザで開く (the real
-                ' mouse); frmAlertB shows the URL, Yes hands it to the shell.
+                ' A right-click on the URL opens cmnText with ブラウザで開く (the real mouse); frmAlertB
+                ' shows the URL, Yes hands it to the shell.
                 Dim p = txt.PointToScreen(txt.GetPositionFromCharIndex(txt.Text.IndexOf("example")))
-                Xdo("mousemove " & p.X + 2 & " " & p.Y + 4, "click 1", "click 3")
+                Xdo("mousemove " & p.X + 2 & " " & p.Y + 4, "click 3")
                 WaitFor(Function() main.cmnText.Visible, 5)
                 Assert.True(main.tsmURL.Available)
                 WhenShown(Of frmAlertB)(Sub(f)
@@ -454,16 +454,18 @@ Public Class IssueJ2Tests
                 Assert.StartsWith("me,", txt.Text)
                 Assert.Equal("Find ", Clipboard.GetText())
 
-                ' The compose window's find (frmFind) by Ctrl+F.
-                main.新規メール作成NToolStripMenuItem.PerformClick()
+                ' The compose window (a reply): a right-click on the quoted URL opens its cmnText with
+                ' ブラウザで開く.
+                main.返信RToolStripMenuItem.PerformClick()
                 Pump()
                 Dim compose = OpenForm(Of frmNewMail)()
-                compose.txtMain.Text = "abc abc"
-                ' A right-click in the compose body opens its cmnText.
-                p = compose.txtMain.PointToScreen(New Drawing.Point(20, 5))
-                Xdo("mousemove " & p.X & " " & p.Y, "click 3")
+                p = compose.txtMain.PointToScreen(compose.txtMain.GetPositionFromCharIndex(compose.txtMain.Text.IndexOf("example")))
+                Xdo("mousemove " & p.X + 2 & " " & p.Y + 4, "click 3")
                 WaitFor(Function() compose.cmnText.Visible, 5)
+                Assert.True(compose.tsmURL.Available)
                 compose.cmnText.Close()
+                ' Its find (frmFind) by Ctrl+F.
+                compose.txtMain.Text = "abc abc"
                 Key(compose.txtMain, Keys.Control Or Keys.F)
                 Dim find2 = OpenForm(Of frmFind)()
                 find2.txtFind.Text = "abc"

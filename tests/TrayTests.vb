@@ -16,7 +16,7 @@ Public Class TrayTests
                     For Each folder As String In {"new1", "new2"}
                         ' Iconified through the window manager, as its minimise button does (WindowState is
                         ' not read here: reading it is not the user's path under Mono).
-                        Diagnostics.Process.Start("xdotool", "search --name ""^PuffMailer"" windowminimize").WaitForExit()
+                        Xdo("search --name ""^PuffMailer"" windowminimize")
                         WaitFor(Function() icon() IsNot Nothing AndAlso icon().Visible AndAlso Not main.ShowInTaskbar, 10)
                         Dim oldRoot As TreeNode = main.treFolders.Nodes(0)
                         Directory.CreateDirectory(Path.Combine(Root, "acc1", "保存", folder))

@@ -1,4 +1,5 @@
-' Job 25: minimising puts the window into the tray (env Minimize:0); the tray's 開く brings it back and rebuilds the tree.
+' Job 25: minimising puts the window into the tray (env Minimize:0); the tray's 開く brings it back, rebuilds the
+' tree and shows the status bar.
 Public Class TrayTests
 
     <Fact>
@@ -29,6 +30,17 @@ Public Class TrayTests
                         Assert.NotSame(oldRoot, main.treFolders.Nodes(0))
                         Assert.Equal(folder, main.treFolders.Nodes(0).Nodes(0).Nodes(2).LastNode.Text)
                         Assert.Equal("\acc1", main.treFolders.SelectedNode.FullPath)
+                        ' The status bar shows NotifyBack's text on screen (under Mono it stayed blank, stacked
+                        ' under the split container of the recreated window).
+                        Dim r = main.StatusStrip1.RectangleToScreen(main.tbsUnder1.Bounds)
+                        Using bmp As New Drawing.Bitmap(r.Width, r.Height)
+                            WaitFor(Function()
+                                        Using g = Drawing.Graphics.FromImage(bmp)
+                                            g.CopyFromScreen(r.Location, Drawing.Point.Empty, r.Size)
+                                        End Using
+                                        Return (From x In Enumerable.Range(0, r.Width) From y In Enumerable.Range(0, r.Height) Select bmp.GetPixel(x, y)).Distinct().Count() > 1
+                                    End Function, 5)
+                        End Using
                     Next
                 End Sub)
         Finally

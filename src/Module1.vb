@@ -1150,4 +1150,14 @@ Module Module1
         g.PageUnit = GraphicsUnit.Point
         g.Transform = New System.Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
     End Sub
+
+    ''' <summary>
+    ''' Raises every control of parent, last first, so the window stacking under Mono (X11) is the
+    ''' order of Controls again, as Windows keeps it.
+    ''' </summary>
+    Public Sub RestackInControlsOrder(ByVal parent As Control)
+        For Each c As Control In parent.Controls.Cast(Of Control).Reverse().ToArray()
+            c.BringToFront()
+        Next
+    End Sub
 End Module

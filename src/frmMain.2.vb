@@ -634,11 +634,8 @@ Partial Public Class frmMain
             ShowInTaskbar = True    '2012/10/14
             PvLoading = False
             ' Mono stacks the controls of the window that ShowInTaskbar recreates in the reverse order
-            ' of Controls, which leaves StatusStrip1 under SplitContainer1. Raise every control, last
-            ' first, so the stacking is the order of Controls again.
-            For Each c As Control In Controls.Cast(Of Control).Reverse().ToArray()
-                c.BringToFront()
-            Next
+            ' of Controls, which leaves StatusStrip1 under SplitContainer1.
+            RestackInControlsOrder(Me)
             If strFolder <> "" And strAccount <> "" Then
                 ' 0 selects the first row and 1 gives -1, which ExpandNodes turns into the last
                 ' row. 2 keeps PvLastRow as it is.

@@ -47,10 +47,7 @@ Public Class frmNewMail
     Private Sub frmNewMail_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Mono (X11) does not restack a window that is not mapped, such as an AutoSize label with no
         ' text; next to txtMain that leaves txtMain under webMain1 though Controls puts it first.
-        ' Raise every control, last first, so the stacking is the order of Controls again.
-        For Each c As Control In Controls.Cast(Of Control).Reverse().ToArray()
-            c.BringToFront()
-        Next
+        RestackInControlsOrder(Me)
     End Sub
 
     Private Sub frmNewMail_Load(sender As Object, e As EventArgs) Handles MyBase.Load

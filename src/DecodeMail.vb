@@ -208,8 +208,8 @@ Public Class DecodeMail
                                             Dim intAmari = strReplace.Length Mod 4
                                             myBytes = Convert.FromBase64String(strReplace.Substring(0, strReplace.Length - intAmari))
                                         Catch ex2 As Exception
+                                            myBytes = System.Text.Encoding.ASCII.GetBytes(mo.body)
                                         End Try
-                                        myBytes = System.Text.Encoding.ASCII.GetBytes(mo.body)
                                     End Try
                                     PvalAttachmentsB.Add(myBytes)
                                 Case "quoted-printable"
@@ -231,7 +231,7 @@ Public Class DecodeMail
                                             myBytes = System.Text.Encoding.GetEncoding(strUNIB).GetBytes(DecodeQuotedPrintable(mo.body, strUNIB))
                                         End Try
                                     End Try
-                                    PvalAttachmentsB.Add(mo.body)
+                                    PvalAttachmentsB.Add(myBytes)
                             End Select
                         End If
                         Dim strConAtt = ""
@@ -294,7 +294,6 @@ Public Class DecodeMail
                             strMailBody = System.Text.Encoding.GetEncoding(strUNIB).GetString(myBytes)
                             Exit For
                         End If
-                        intA += 1
                     Next
                     If boo7above = False Then
                         strMailBody = strBody
@@ -452,7 +451,7 @@ Public Class DecodeMail
                                                             myBytes = System.Text.Encoding.GetEncoding(strCod).GetBytes(DecodeQuotedPrintable(myNewMail.body, strCod))
                                                         End Try
                                                     End Try
-                                                    PvalAttachmentsB.Add(myNewMail.body)
+                                                    PvalAttachmentsB.Add(myBytes)
                                             End Select
 
                                         End If
@@ -514,6 +513,7 @@ Public Class DecodeMail
                                                 Dim myBytes() As Byte = Convert.FromBase64String(strReplace.Substring(0, strReplace.Length - intAmari))
                                                 tmpdecode = System.Text.Encoding.GetEncoding(ent).GetString(myBytes)
                                             Catch ex2 As Exception
+                                                tmpdecode = ""
                                                 MsgBox("*******PuffMailerからのメッセージ*******" & vbCrLf & "メールのデコード(Base64)に失敗しました。" & vbCrLf & ex.Message)
                                             End Try
                                         End Try
@@ -529,7 +529,6 @@ Public Class DecodeMail
                                                 tmpdecode = System.Text.Encoding.GetEncoding(ent).GetString(myBytes)
                                                 Exit For
                                             End If
-                                            intA += 1
                                         Next
                                         If boote7above = False Then
                                             If CodeB <> "" Then

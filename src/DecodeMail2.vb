@@ -97,13 +97,17 @@ Public Class DecodeMail2
                         If strcharset <> "" Then
                             ' The decoded text is only turned into bytes to measure its size. An
                             ' unknown charset name makes GetEncoding throw, and the catch then
-                            ' tries Base64.
+                            ' tries Base64 and then the ASCII bytes.
                             bytes = System.Text.Encoding.GetEncoding(strcharset).GetBytes(DecodeUUEncode(Trim(x1s.Groups("content").Value)))
                         Else
                             bytes = System.Text.Encoding.GetEncoding("us-ascii").GetBytes(DecodeUUEncode(Trim(x1s.Groups("content").Value)))
                         End If
                     Catch ex As Exception
-                        bytes = Convert.FromBase64String(DecodeUUEncode(Trim(x1s.Groups("content").Value)))
+                        Try
+                            bytes = Convert.FromBase64String(DecodeUUEncode(Trim(x1s.Groups("content").Value)))
+                        Catch ex2 As Exception
+                            bytes = System.Text.Encoding.ASCII.GetBytes(DecodeUUEncode(Trim(x1s.Groups("content").Value)))
+                        End Try
 
                     End Try
 
@@ -263,7 +267,7 @@ Public Class DecodeMail2
                     Dim high1 As Boolean = False
                     Dim bytes As Byte() = System.Text.Encoding.GetEncoding("ascii").GetBytes(strMailBody_1)
                     Dim astr As Byte
-                    For i As Integer = 0 To bytes.Length - 1 Step 2
+                    For i As Integer = 0 To bytes.Length - 1
                         astr = bytes(i)
                         ' An ESC byte or any byte of 0x80 or above makes the whole body be decoded
                         ' again with the part's charset.
@@ -502,7 +506,7 @@ Public Class DecodeMail2
                                             Dim bytes As Byte() = System.Text.Encoding.GetEncoding("ascii").GetBytes(mo2.body)
 
                                             Dim astr As Byte
-                                            For idx As Integer = 0 To bytes.Length - 1 Step 2
+                                            For idx As Integer = 0 To bytes.Length - 1
                                                 astr = bytes(idx)
                                                 If &H1B = astr OrElse &H80 <= astr Then
                                                     high2 = True

@@ -465,12 +465,9 @@ Public Class DecodeMultiLine2
 
                     strQP = sbBuff.ToString
 
-                    ' Odd-length text is made even: length 3 "abc" becomes "abc=", while length 3
-                    ' "ab=" becomes "ab". Even-length text is left alone. The same rule is applied
+                    ' Odd-length text ending in "=" loses that "=": length 3 "ab=" becomes "ab".
+                    ' Other text is left alone. The same rule is applied
                     ' at each flush below.
-                    If strQP.Length Mod 2 > 0 AndAlso strQP.EndsWith("=") = False Then
-                        strQP = strQP & "="
-                    End If
 
                     If strQP.Length Mod 2 > 0 AndAlso strQP.EndsWith("=") = True Then
                         strQP = strQP.Substring(0, strQP.Length - 1)
@@ -511,7 +508,7 @@ Public Class DecodeMultiLine2
                     End If
 
                     If PvMIME = "quoted-printable" Then
-                        sbBuff.Append(regMatch.Groups("encodedtext").Value.ToString)
+                        sbBuff.Append(strEncodedPara_)
                         strbkCharset = PvCharset
                     Else
                         '変換の実施
@@ -568,7 +565,14 @@ Public Class DecodeMultiLine2
                 End If
 
                 If PvMIME = "quoted-printable" Then
-                    sbBuff.Append(regMatch.Groups("encodedtext").Value.ToString)
+                    If Trim(regMatch.Groups("preascii").Value) <> "" Then
+                        If sbBuff.ToString <> "" Then
+                            sbDecoded.Append(Converter(sbBuff.ToString, "quoted-printable", strbkCharset))
+                            sbBuff.Clear()
+                        End If
+                        sbDecoded.Append(regMatch.Groups("preascii").Value)
+                    End If
+                    sbBuff.Append(regMatch.Groups("encodedtext").Value.ToString.Replace("_", " "))
                     strbkCharset = PvCharset
                 Else
                     Dim strDecodeText As String = ""
@@ -577,10 +581,6 @@ Public Class DecodeMultiLine2
                     ' the same order as the input.
                     If sbBuff.ToString <> "" Then
                         strDecodeText = sbBuff.ToString
-
-                        If strDecodeText.Length Mod 2 > 0 AndAlso strDecodeText.EndsWith("=") = False Then
-                            strDecodeText = strDecodeText & "="
-                        End If
 
                         If strDecodeText.Length Mod 2 > 0 AndAlso strDecodeText.EndsWith("=") = True Then
                             strDecodeText = strDecodeText.Substring(0, strDecodeText.Length - 1)
@@ -601,9 +601,9 @@ Public Class DecodeMultiLine2
                         strDecodeText = strDecodeText.Substring(0, strDecodeText.Length - 1)
                     End If
 
-                    ' preascii is trimmed, so whitespace between two encoded words, including the
-                    ' space inserted above, does not appear in the result.
-                    sbDecoded.Append(Trim(regMatch.Groups("preascii").Value) & Converter(strDecodeText, PvMIME, PvCharset))
+                    ' preascii made only of whitespace is dropped, so whitespace between two encoded
+                    ' words, including the space inserted above, does not appear in the result.
+                    sbDecoded.Append(If(Trim(regMatch.Groups("preascii").Value) = "", "", regMatch.Groups("preascii").Value) & Converter(strDecodeText, PvMIME, PvCharset))
 
                 End If
             End If
@@ -616,10 +616,6 @@ Public Class DecodeMultiLine2
             Dim strQP As String = ""
 
             strQP = sbBuff.ToString
-
-            If strQP.Length Mod 2 > 0 AndAlso strQP.EndsWith("=") = False Then
-                strQP = strQP & "="
-            End If
 
             If strQP.Length Mod 2 > 0 AndAlso strQP.EndsWith("=") = True Then
                 strQP = strQP.Substring(0, strQP.Length - 1)

@@ -64,7 +64,7 @@ Public Class DecodeMultiLine : Implements IDisposable
                         PvMIME = DEFAULTMIME
                     End If
                     If PvMIME = "quoted-printable" Then
-                        SBTemp.Append(RM.Groups("encodedtext").Value.ToString())
+                        SBTemp.Append(pvPara)
                         strPrevCharset = PvCharset
                     ElseIf pMIME <> "" Then
                         SB.Append(Converter(pvPara, PvMIME, PvCharset))
@@ -82,7 +82,6 @@ Public Class DecodeMultiLine : Implements IDisposable
                                 SB.Append(System.Text.Encoding.GetEncoding(PvCharset).GetString(byteEnc))
                                 Exit For
                             End If
-                            intIndex += 1
                         Next
                         If Found = False Then SB.Append(pvPara)
                     End If
@@ -110,6 +109,16 @@ Public Class DecodeMultiLine : Implements IDisposable
                 ' bytes of one character split across words are joined first. The charset of
                 ' the last buffered word is used.
                 If PvMIME = "quoted-printable" Then
+                    If Trim(RM.Groups("preascii").Value) <> "" Then
+                        If SBTemp.ToString() <> "" Then
+                            Dim strTemp As String = SBTemp.ToString()
+                            If strTemp.Length Mod 2 > 0 AndAlso Not strTemp.EndsWith("=") Then strTemp &= "="
+                            If strTemp.Length Mod 2 > 0 AndAlso strTemp.EndsWith("=") Then strTemp = strTemp.Substring(0, strTemp.Length - 1)
+                            SB.Append(Converter(strTemp, "quoted-printable", strPrevCharset))
+                            SBTemp.Clear()
+                        End If
+                        SB.Append(RM.Groups("preascii").Value)
+                    End If
                     SBTemp.Append(RM.Groups("encodedtext").Value.ToString())
                     strPrevCharset = PvCharset
                 Else
@@ -128,9 +137,9 @@ Public Class DecodeMultiLine : Implements IDisposable
                     strTemp = RM.Groups("encodedtext").Value.ToString()
                     If strTemp.Length Mod 2 > 0 AndAlso Not strTemp.EndsWith("=") Then strTemp &= "="
                     If strTemp.Length Mod 2 > 0 AndAlso strTemp.EndsWith("=") Then strTemp = strTemp.Substring(0, strTemp.Length - 1)
-                    ' The text before the word is trimmed, so whitespace between encoded words
-                    ' is dropped.
-                    SB.Append(Trim(RM.Groups("preascii").Value) & Converter(strTemp, PvMIME, PvCharset))
+                    ' Text before the word that is only whitespace is dropped, so whitespace
+                    ' between encoded words is dropped.
+                    SB.Append(If(Trim(RM.Groups("preascii").Value) = "", "", RM.Groups("preascii").Value) & Converter(strTemp, PvMIME, PvCharset))
                     ' SB2 collects the raw encoded text for PvDecoded2, which is decoded in
                     ' one go with the MIME and charset of the last word.
                     SB2.Append(Trim(RM.Groups("preascii").Value) & strTemp)

@@ -292,7 +292,7 @@ Public Class MailOpen
                 wk = strLineText.Replace("""", "")
                 If Trim(wk).ToLower.StartsWith("boundary=") Then
                     If strBoundary = "" Then
-                        strBoundary = wk.Substring(10, wk.Length - 10)
+                        strBoundary = Trim(wk).Substring(9, Trim(wk).Length - 9)
                     End If
                 Else
                     If strBoundary = "" Then

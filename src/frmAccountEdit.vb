@@ -143,7 +143,7 @@ Public Class frmAccountEdit
             Exit Sub
         End If
 
-        If txtAccount.Text = "" Then
+        If Trim(txtAccount.Text) = "" Then
             MsgBox("アカウント名をを入力してください。")
             txtAccount.Focus()
             Exit Sub
@@ -202,7 +202,7 @@ Public Class frmAccountEdit
         Dim sb As System.Text.StringBuilder = New System.Text.StringBuilder
 
         Dim OldAccount As String = PvAccount
-        ' The folder name is the trimmed text, while the checks above ran on the untrimmed text.
+        ' The folder name is the trimmed text, while the character checks above ran on the untrimmed text.
         Dim NewAccount As String = Trim(txtAccount.Text)
 
         Dim oPath As String = ROOTPATH & "\" & OldAccount
@@ -400,8 +400,8 @@ Public Class frmAccountEdit
     End Sub
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
-        For Each idx As Integer In lstReplyTo.SelectedIndices
-            lstReplyTo.Items.RemoveAt(idx)
+        For i As Integer = lstReplyTo.SelectedIndices.Count - 1 To 0 Step -1
+            lstReplyTo.Items.RemoveAt(lstReplyTo.SelectedIndices(i))
         Next
     End Sub
 

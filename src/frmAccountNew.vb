@@ -23,7 +23,7 @@ Public Class frmAccountNew
             Exit Sub
         End If
 
-        If txtAccount.Text = "" Then
+        If acname = "" Then
             MsgBox("アカウント名をを入力してください。")
             txtAccount.Focus()
             Exit Sub
@@ -83,6 +83,7 @@ Public Class frmAccountNew
             End If
         Catch ex As Exception
             MsgBox("アカウントフォルダの作成に失敗しました。")
+            Exit Sub
         End Try
 
         '新規アカウントの各フォルダにindex.txtを作成
@@ -101,6 +102,7 @@ Public Class frmAccountNew
             FileClose()
         Catch ex As Exception
             MsgBox("index.txtの作成に失敗しました。" & vbCrLf & ex.Message)
+            Exit Sub
         End Try
         Dim sssl As String
         sssl = "0"
@@ -157,6 +159,7 @@ Public Class frmAccountNew
             FileClose()
         Catch ex As Exception
             MsgBox("アカウントファイル(account.txt)の作成に失敗しました。" & vbCrLf & ex.Message)
+            Exit Sub
         End Try
 
         '送信設定ファイル(send.txt)
@@ -286,7 +289,8 @@ Public Class frmAccountNew
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
         Dim iNo As Integer
-        For Each iNo In lstReplyTo.SelectedIndices
+        For i As Integer = lstReplyTo.SelectedIndices.Count - 1 To 0 Step -1
+            iNo = lstReplyTo.SelectedIndices(i)
             lstReplyTo.Items.RemoveAt(iNo)
         Next
     End Sub

@@ -215,7 +215,7 @@ Public Class frmAddressSelect
             Dim strAds() As String
             For Each v As DataGridViewRow In dgvAddress.Rows
                 ' The group cell holds space-separated group paths.
-                strAds = dgvAddress.Item("clmGroup", v.Index).Value.ToString.Split(New Char(0) {" "c})
+                strAds = System.Convert.ToString(dgvAddress.Item("clmGroup", v.Index).Value).Split(New Char(0) {" "c})
                 For Each w As String In strAds
                     ' A row matches its group or any subgroup. With "A" selected, "A" and "A\B"
                     ' match but "AB" does not. StartsWith is not affected by Option Compare Text.
@@ -313,7 +313,7 @@ Public Class frmAddressSelect
                 End If
             Next
         Else
-            If treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
+            If treAddress.SelectedNode IsNot Nothing AndAlso treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
                 ' The entry is the group path without the root prefix, for example "Work\Sales".
                 lstAddress.Items.Add(treAddress.SelectedNode.FullPath.Replace("全てのアドレス\", ""))
             End If
@@ -332,7 +332,7 @@ Public Class frmAddressSelect
                 End If
             Next
         Else
-            If treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
+            If treAddress.SelectedNode IsNot Nothing AndAlso treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
                 lstCc.Items.Add(treAddress.SelectedNode.FullPath.Replace("全てのアドレス\", ""))
             End If
         End If
@@ -350,7 +350,7 @@ Public Class frmAddressSelect
                 End If
             Next
         Else
-            If treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
+            If treAddress.SelectedNode IsNot Nothing AndAlso treAddress.SelectedNode.Text <> "" AndAlso treAddress.SelectedNode.FullPath <> "全てのアドレス" Then
                 lstBcc.Items.Add(treAddress.SelectedNode.FullPath.Replace("全てのアドレス\", ""))
             End If
         End If

@@ -60,12 +60,12 @@ Public Class frmFind
         End If
 
         If I > -1 Then
-            frmN.txtMain.Select(I, txtFind.Text.Length)
+            frmN.txtMain.Select(I, Trim(txtFind.Text).Length)
             frmN.Activate()
             frmN.txtMain.Focus()
             frmN.txtMain.ScrollToCaret()
             ' In "abcabc", searching "bc" hits 1, then 4; the third search wraps to 0.
-            PvFind = I + txtFind.Text.Length
+            PvFind = I + Trim(txtFind.Text).Length
         Else
             MsgBox("最後まで検索しました。初めから検索します。")
             PvFind = 0

@@ -61,12 +61,12 @@ Public Class frmFind2
         End If
 
         If I > -1 Then
-            frmN.txtMain1.Select(I, txtFind.Text.Length)
+            frmN.txtMain1.Select(I, Trim(txtFind.Text).Length)
             frmN.Activate()
             frmN.txtMain1.Focus()
             frmN.txtMain1.ScrollToCaret()
             ' In "abcabc", searching "bc" hits 1, then 4; the third search wraps to 0.
-            PvFind = I + txtFind.Text.Length
+            PvFind = I + Trim(txtFind.Text).Length
         Else
             ' No match from PvFind onward, so the next search restarts from the top.
             MsgBox("最後まで検索しました。初めから検索します。")

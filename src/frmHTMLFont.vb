@@ -56,6 +56,7 @@ Public Class frmHTMLFont
                 cmbFont.Items.Add(F.Name)
             End If
         Next
+        fonts.Dispose()
 
     End Sub
 

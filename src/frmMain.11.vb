@@ -134,10 +134,11 @@ Partial Public Class frmMain
 
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
 
+            Dim objCSV As System.IO.StreamReader = Nothing
             Try
 
                 Dim strPath As String = ROOTPATH & treFolders.SelectedNode.FullPath & "\"
-                Dim objCSV As New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding(Trim("Shift-JIS")))
+                objCSV = New System.IO.StreamReader(OpenFileDialog1.FileName, System.Text.Encoding.GetEncoding(Trim("Shift-JIS")))
                 Dim sb1 As New System.Text.StringBuilder
                 Dim strData As String = ""
                 Dim buff As String = ""
@@ -188,6 +189,7 @@ Partial Public Class frmMain
                 MsgBox("完了")
 
             Catch ex As Exception
+                If objCSV IsNot Nothing Then objCSV.Close()
                 MsgBox("インポートエラー" & vbCrLf & ex.Message)
                 Exit Sub
             End Try
@@ -395,7 +397,7 @@ Partial Public Class frmMain
                                 End Try
 
                                 '文字コードはそのまま保存
-                                If PvHTMLENCODESWITCH = True Then
+                                If PvHTMLENCODESWITCH = True AndAlso charcode <> "" Then
                                     stfmt = New System.IO.StreamWriter(returnfp, False, System.Text.Encoding.GetEncoding(charcode))
                                 Else
                                     stfmt = New System.IO.StreamWriter(returnfp)
@@ -433,7 +435,7 @@ Partial Public Class frmMain
 
                             Dim ff7 As Integer = FreeFile()
                             FileOpen(ff7, strtempfp & "temp.html", OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
-                            Print(ff7, "<head><meta http-equiv=""Content-Type"" content=""text/html""; charset=""""></head>" & System.Net.WebUtility.HtmlEncode(mm.MailBody).Replace(vbCrLf, "<br>"))
+                            Print(ff7, "<head><meta http-equiv=""Content-Type"" content=""text/html; charset=shift_jis""></head>" & System.Net.WebUtility.HtmlEncode(mm.MailBody).Replace(vbCrLf, "<br>"))
                             FileClose()
                             wMain1.Source = New Uri(strtempfp & "temp.html")
 
@@ -467,6 +469,7 @@ Partial Public Class frmMain
                     objFile = Nothing
                 Catch
                 End Try
+                MsgBox(ex.Message)
 
             End Try
 

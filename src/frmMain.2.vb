@@ -252,7 +252,7 @@ Partial Public Class frmMain
                 Case "2"    '自動受信するアカウント
                     If IsNothing(PvAutoReceives) = False Then
                         ' This first pass finds the last non-empty entry, so only that thread gets
-                        ' LastAccount True and refreshes the list once for the whole batch. A
+                        ' LastAccount True. A
                         ' duplicate of that name also gets True.
                         For Each arrAutoReceive In PvAutoReceives
                             If arrAutoReceive <> "" Then strLastAutoReceive = arrAutoReceive
@@ -498,9 +498,9 @@ Partial Public Class frmMain
                     ' message and goes to the status bar.
                     If strNewMailPop = "" Then
                         Try
-                            ' Invoke moves the list refresh to the UI thread. It runs only for the
-                            ' last account and only when mail arrived.
-                            If objPop.NewMailNum > 0 And rp.LastAccount Then
+                            ' Invoke moves the list refresh to the UI thread. It runs for each
+                            ' account only when mail arrived.
+                            If objPop.NewMailNum > 0 Then
                                 If Me.WindowState <> FormWindowState.Minimized Then
                                     Me.Invoke(New UpdateListDelegate(AddressOf UpdateList))
                                 End If
@@ -512,7 +512,6 @@ Partial Public Class frmMain
                                 PvNewMailAccount = strAccount
                                 Me.Invoke(New ShowNewMailDelegate(AddressOf ShowNewMail), objPop.NewMails)
                             Catch ive As InvalidOperationException
-                                Return
                             Catch ex As Exception
                                 MsgBox("新着画面表示エラー" + vbCrLf + ex.Message)
                             End Try

@@ -233,12 +233,13 @@ Partial Public Class frmMain
             Dim PvHTML As String = "0"
             Dim PvSendHTML As String = "0"
             Dim PvHTMLEncoding As String = "0"
-            Dim PvLastFolder As String
+            Dim PvLastFolder As String = ""
             Dim PvLastRow As Integer = 0
 
-            ' This needs a selected folder node. Without one the exception is swallowed, and the
-            ' file is left unchanged because it is only opened further down.
-            PvLastFolder = treFolders.SelectedNode.FullPath
+            ' Without a selected folder node, LastFolder is written empty.
+            If treFolders.SelectedNode IsNot Nothing Then
+                PvLastFolder = treFolders.SelectedNode.FullPath
+            End If
 
             If WindowState = FormWindowState.Maximized Then
 

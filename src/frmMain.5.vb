@@ -43,8 +43,8 @@ Partial Public Class frmMain
                 strbuff = sr.ReadLine
                 ' Each line is split at its first colon: the key is the text before it and the
                 ' value is everything after, so a value may itself contain colons. A line with no
-                ' colon, including an empty line, makes Substring throw, which ends reading at
-                ' that line and jumps to the outer Catch.
+                ' colon, including an empty line, is skipped.
+                If strbuff.IndexOf(":") < 0 Then Continue Do
                 strname = strbuff.Substring(0, strbuff.IndexOf(":"))
                 Select Case strname.ToLower
                     Case "fontfolder"
@@ -256,8 +256,8 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
-    ''' Re-reads only the font keys from ENVFILE and applies them. The colon rule and the early stop
-    ''' on a bad line are the same as in EnvSettingRead.
+    ''' Re-reads only the font keys from ENVFILE and applies them. The colon rule is the same as in
+    ''' EnvSettingRead; a bad size stops reading early.
     ''' </summary>
     Private Sub FontSettingRead()
         Dim sr As StreamReader = Nothing
@@ -275,6 +275,7 @@ Partial Public Class frmMain
             sr = New StreamReader(ENVFILE, System.Text.Encoding.GetEncoding("Shift-jis"))
             Do While sr.Peek() >= 0
                 strbuff = sr.ReadLine
+                If strbuff.IndexOf(":") < 0 Then Continue Do
                 strname = strbuff.Substring(0, strbuff.IndexOf(":"))
                 Select Case strname.ToLower
                     Case "fontfolder"

@@ -403,10 +403,9 @@ Partial Public Class frmMain
         End Try
         Dim selectRow As Integer = 0
         ' The grid still holds the deleted rows here, so rowCount counts them too. With sIndex 5
-        ' and 3 rows selected, selectRow is 3. With sIndex 0 and 2 rows selected it is -1, which
-        ' clears the preview instead of selecting a row.
+        ' and 3 rows selected, selectRow is 3. With sIndex 0, the top row, selectRow is 0.
         Dim rowCount As Integer = dgvMain.Rows.Count - 1
-        If sIndex = 1 Then          '最上行を触っての更新なら 2022/08/21
+        If sIndex = 0 Then          '最上行を触っての更新なら 2022/08/21
             If sIndex < rowCount Then
                 selectRow = sIndex
             Else
@@ -440,13 +439,14 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' GetNodeAt returns Nothing over empty space, which leaves no node selected; the handlers
+    ''' GetNodeAt returns Nothing over empty space, and the current selection is then kept; the handlers
     ''' below read SelectedNode.FullPath and need a node. With two or more grid rows selected, the
     ''' tree selection stays as it is.
     ''' </summary>
     Private Sub treFolders_MouseDown(sender As Object, e As MouseEventArgs) Handles treFolders.MouseDown
         If dgvMain.SelectedRows.Count < 2 Then
-            treFolders.SelectedNode = treFolders.GetNodeAt(e.X, e.Y) '2019/01/26 MouseEventArgsは左上隅座標値なので 20170803
+            Dim trnHit As TreeNode = treFolders.GetNodeAt(e.X, e.Y) '2019/01/26 MouseEventArgsは左上隅座標値なので 20170803
+            If trnHit IsNot Nothing Then treFolders.SelectedNode = trnHit
         End If
     End Sub
 

@@ -244,7 +244,10 @@ Partial Public Class frmMain
             If ALERTOPENHTML Then
                 Dim frm As New frmAlertHTML
                 frm.ShowDialog()
-                If Not frm.YesNo Then Exit Sub
+                If Not frm.YesNo Then
+                    frm.Dispose()
+                    Exit Sub
+                End If
                 If frm.NeverShow Then
                     ALERTOPENHTML = False
                     ' "Never show" is saved to ENVFILE so the warning stays off after a restart.

@@ -173,7 +173,7 @@ NEXT_MAIL:
                         ' attach. Sort in CreateList compares whole strings, so the date field
                         ' decides the order first. CreateList splits this on "," and expects 7
                         ' parts.
-                        arrMails.Add(strData(3) & "," & strData(0) & "," & strData(1) & "," & strData(2) & "," & strData(4) & "," & strPath & "," & strData(10))
+                        arrMails.Add(strData(3) & "," & strData(0) & "," & strData(1) & "," & strData(2) & "," & strData(4) & "," & strPath.Replace(",", "<COMMA>") & "," & strData(10))
 
                         ' The flag is reset so the next index line starts unmatched.
                         blnFound = False
@@ -268,6 +268,7 @@ NEXT_MAIL:
                                 frmMain.PreviewMail(dgvMain, lvwAttach, txtMain1, webMain1, PvHTML, dgvMain.Item("clmFileName", hti.RowIndex).Value, hti.RowIndex, False)
                             End If
                         Catch ex As Exception
+                            MsgBox("RowIndexエラー" & vbCrLf & ex.Message)
                         End Try
                     End If
                 ElseIf e.Button = MouseButtons.Left Then
@@ -305,6 +306,7 @@ NEXT_MAIL:
                 If e.Button = MouseButtons.Left Then
 
                     '左ダブルクリック
+                    If dgvMain.SelectedRows.Count = 0 Then Exit Sub
                     Dim index As Integer = dgvMain.SelectedRows(0).Index
 
                     'HTMLのプレビュー作成
@@ -335,6 +337,7 @@ NEXT_MAIL:
                 frmAlertHTML1.ShowDialog()
                 If (frmAlertHTML1.YesNo = False) Then
                     ' Declining leaves PvHTML and the view unchanged.
+                    frmAlertHTML1.Dispose()
                     Exit Sub
                 Else
                     '今後この通知を表示しない
@@ -566,9 +569,9 @@ NEXT_MAIL:
             dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmReceiveDay").Value = strArrMail(0)
             ' The hidden file name column holds the full path, which is the folder path plus the
             ' file name. All open, reply, forward and attachment actions read it.
-            dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmFileName").Value = strArrMail(5) & "\" & strArrMail(4)
+            dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmFileName").Value = strArrMail(5).Replace("<COMMA>", ",") & "\" & strArrMail(4)
             ' The folder column shows the full folder path, not only the folder name.
-            dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmFolderName").Value = strArrMail(5)
+            dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmFolderName").Value = strArrMail(5).Replace("<COMMA>", ",")
             dgvMain.Rows(dgvMain.Rows.Count - 1).Cells("clmAttach").Value = strArrMail(6)
         Next
 

@@ -74,6 +74,7 @@ Public Class frmSearch2
 
         ' Needs at least one selected row, because SelectedRows(0) throws when the selection is
         ' empty.
+        If dgvMain.SelectedRows.Count = 0 Then Exit Sub
         Dim Index As Integer = dgvMain.SelectedRows.Item(0).Index
 
         If dgvMain.SelectedRows.Count > 1 Then
@@ -171,6 +172,7 @@ Public Class frmSearch2
                             frmMain.PreviewMail(dgvMain, lvwAttach, txtMain1, webMain1, PvHTML, dgvMain("clmFileName", ht.RowIndex).Value, ht.RowIndex, False)
                         End If
                     Catch ex As Exception
+                        MsgBox(ex.Message)
                     End Try
                 End If
             ElseIf e.Button = MouseButtons.Left Then
@@ -179,7 +181,7 @@ Public Class frmSearch2
                 If Not ((Control.ModifierKeys And Keys.Shift) = Keys.Shift) And Not ((Control.ModifierKeys And Keys.Control) = Keys.Control) Then
                     ' A plain click inside an existing multi-row selection does not collapse it or
                     ' preview anything.
-                    If dgvMain.SelectedRows.Count > 1 Then
+                    If dgvMain.SelectedRows.Count > 1 AndAlso ht.RowIndex > -1 AndAlso dgvMain.Rows(ht.RowIndex).Selected Then
                         'Nothing
                     Else
                         If ht.RowIndex > -1 Then
@@ -206,6 +208,7 @@ Public Class frmSearch2
             If e.Button = MouseButtons.Left Then
 
                 ' Uses the row that the first click of the double click selected.
+                If dgvMain.SelectedRows.Count = 0 Then Exit Sub
                 Dim Index As Integer = dgvMain.SelectedRows(0).Index
                 Dim PvHTMLFileName As String = IO.Path.GetTempPath & "PuffMailer\" & System.IO.Path.GetFileName(dgvMain("clmFileName", Index).Value).ToString().Replace(".txt", "") & "\temp.html"
                 If PvHTML = True And Not System.IO.File.Exists(PvHTMLFileName) Then
@@ -234,6 +237,7 @@ Public Class frmSearch2
                 If Dialog.YesNo = True Then
                     'Nothing
                 Else
+                    Dialog.Dispose()
                     Exit Sub
                 End If
                 If Dialog.NeverShow = True Then
@@ -503,6 +507,8 @@ Public Class frmSearch2
                 End If
                 sr = Nothing
                 MsgBox("インデックスファイル(index.txt)の読み込みに失敗しました" & vbCrLf & ex.Message)
+                sb.Clear()
+                Continue For
             End Try
 
             ' Overwrites index.txt (append False) in UTF-8 with whatever lines sb holds at this

@@ -161,6 +161,7 @@ Public Class frmServer
             Catch ex As Exception
                 ' The file is rewritten empty, so the next listing starts from an empty file.
                 ' FileClose with no arguments closes every file opened with FileOpen.
+                If objsr IsNot Nothing Then objsr.Close()
                 MsgBox("サーバーファイル(server.txt)の読み込みに失敗しました。" & vbCrLf & ex.Message)
                 Dim flNum As Integer
                 flNum = FreeFile()
@@ -350,7 +351,7 @@ Public Class frmServer
                     objReceiving.Visible = True
                 End If
                 objReceive = New ReceiveMail(strPOP3Server, strPOP3Port, objReceiving, lngTimeout, CInt(strPOP3SSL))
-                tbsUnder1.Text = "サーバーに接続中..."
+                Me.Invoke(New UnderMessageDelegate(AddressOf ServerMessage), "サーバーに接続中...")
 
                 If objReceive.ConstOK = False Then
                     objReceiving.Close()
@@ -361,7 +362,7 @@ Public Class frmServer
                     GoTo TimerStartFunc
                 End If
 
-                tbsUnder1.Text = "ログイン認証中..."
+                Me.Invoke(New UnderMessageDelegate(AddressOf ServerMessage), "ログイン認証中...")
                 If objReceive.Login(strPOP3User, strPOP3Pass) = False Then '認証
                     objReceiving.Close()
                     objReceiving.Dispose()
@@ -369,7 +370,7 @@ Public Class frmServer
                     GoTo TimerStartFunc
                 End If
 
-                tbsUnder1.Text = "メール処理中..."
+                Me.Invoke(New UnderMessageDelegate(AddressOf ServerMessage), "メール処理中...")
                 If objReceive.GetandDelMail(ROOTPATH & "\" & PvAccount & "\" & FOLDERRECEIVE, strDel, strDelServer, strPOPDelBefore, strSort, PvReceiveCode, PvAccount) = True Then
                     objReceiving.Close()
                     objReceiving.Dispose()
@@ -411,6 +412,8 @@ TimerStartFunc:
                     Try
                         Me.Invoke(New UnderMessageDelegate(AddressOf UnderMessage), "自動受信待機中...")
                     Catch ex As InvalidOperationException
+                        RECEIVINGSTATUS = 0 '終了
+                        RECEIVINGARR.Remove(PvAccount)
                         Exit Sub
                     Catch ex As Exception
                         MsgBox(ex.Message)
@@ -442,6 +445,10 @@ TimerStartFunc:
     Private Sub UnderMessage(ByVal strText As String)
         frmMain.tbsUnder1.Text = strText
         Exit Sub
+    End Sub
+
+    Private Sub ServerMessage(ByVal strText As String)
+        tbsUnder1.Text = strText
     End Sub
 
     ''' <summary>

@@ -223,6 +223,7 @@ Public Class frmSettingEnv
         f.ShowDialog()
         If f.Accounts <> "-1" Then retAutoReceives = f.Accounts
         f.Close()
+        f.Dispose()
     End Sub
     ReadOnly Property TimerInterval As Long
         Get

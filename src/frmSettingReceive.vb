@@ -249,7 +249,7 @@ Public Class frmSettingReceive
 
     Private Sub frmSettingReceive_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim sPath As String = ROOTPATH & "\" & PvAccount & "\receive.txt"
-        Dim st As System.IO.StreamReader
+        Dim st As System.IO.StreamReader = Nothing
         Dim aLine As String = ""
         Dim sKEY As String = ""
 
@@ -370,6 +370,8 @@ Public Class frmSettingReceive
             End If
 
         Catch ex As Exception
+            If st IsNot Nothing Then st.Close()
+            st = Nothing
             Dim Res As DialogResult = MessageBox.Show("frmSettingReceive-Load" & vbCrLf & "受信設定ファイル(receive.txt)が壊れています。" & vbCrLf & "再作成しますか？",
                                                       "受信設定ファイル設定の破損",
                                                       MessageBoxButtons.YesNo)

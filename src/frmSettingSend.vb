@@ -113,19 +113,19 @@ Public Class frmSettingSend
             Else
                 rdoSending0.Checked = True
             End If
-            If strCode_h.ToLower = "iso-2022-jp" Or strCode_h.ToLower = "utf-8" Then
+            If strCode_h.ToLower = "iso-2022-jp" Or strCode_h.ToLower = "utf-8" Or strCode_h.ToLower = "shift_jis" Then
                 cmbCode_h.SelectedItem = strCode_h
             Else
                 cmbCode_h.SelectedItem = "その他"
                 txtCode_h.Text = strCode_h
             End If
-            If strCode_s.ToLower = "iso-2022-jp" Or strCode_s.ToLower = "utf-8" Then
+            If strCode_s.ToLower = "iso-2022-jp" Or strCode_s.ToLower = "utf-8" Or strCode_s.ToLower = "shift_jis" Then
                 cmbCode_s.SelectedItem = strCode_s
             Else
                 cmbCode_s.SelectedItem = "その他"
                 txtCode_s.Text = strCode_s
             End If
-            If strCode_b.ToLower = "iso-2022-jp" Or strCode_b.ToLower = "utf-8" Then
+            If strCode_b.ToLower = "iso-2022-jp" Or strCode_b.ToLower = "utf-8" Or strCode_b.ToLower = "shift_jis" Then
                 cmbCode_b.SelectedItem = strCode_b
             Else
                 cmbCode_b.SelectedItem = "その他"

@@ -62,8 +62,8 @@ Public Class frmSettingView
             strAttachL = arrSet(11)         '添付ファイル
             strMinimize = arrSet(12)        '最小化
             strBalloon = arrSet(13)         'バルーンヒント
-            ' The folder names are trimmed before they are shown. OK checks the untrimmed text and
-            ' then saves the trimmed value.
+            ' The folder names are trimmed before they are shown. OK checks the characters of the
+            ' untrimmed text and then saves the trimmed value.
             Me.txtFolderReceive.Text = Trim(arrSet(14))     '受信フォルダー名
             Me.txtFolderSend.Text = Trim(arrSet(15))        '送信フォルダー名
             Me.txtFolderSave.Text = Trim(arrSet(16))        '保存フォルダー名
@@ -238,19 +238,19 @@ Public Class frmSettingView
         End If
         ' The empty checks run after the character checks. The first failing rule shows its
         ' message and leaves the dialog open without saving.
-        If Me.txtFolderReceive.Text = "" Then
+        If Trim(Me.txtFolderReceive.Text) = "" Then
             MsgBox("受信フォルダー名を入力して下さい。")
             Exit Sub
         End If
-        If Me.txtFolderSend.Text = "" Then
+        If Trim(Me.txtFolderSend.Text) = "" Then
             MsgBox("送信フォルダー名を入力して下さい。")
             Exit Sub
         End If
-        If Me.txtFolderSave.Text = "" Then
+        If Trim(Me.txtFolderSave.Text) = "" Then
             MsgBox("保存フォルダー名を入力して下さい。")
             Exit Sub
         End If
-        If Me.txtFolderTrash.Text = "" Then
+        If Trim(Me.txtFolderTrash.Text) = "" Then
             MsgBox("ごみ箱フォルダー名を入力して下さい。")
             Exit Sub
         End If

@@ -126,7 +126,7 @@ Public Class frmSort
                     MsgBox("フォルダを選択してください")
                     Exit Sub
                 Else
-                    If treFolders.SelectedNode.FullPath = "" OrElse treFolders.SelectedNode.Parent.FullPath = "" Then
+                    If treFolders.SelectedNode.FullPath = "" OrElse IsNothing(treFolders.SelectedNode.Parent) OrElse treFolders.SelectedNode.Parent.FullPath = "" Then
                         MsgBox("アカウントルートフォルダには移動できません")
                         Exit Sub
                     End If

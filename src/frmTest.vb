@@ -176,9 +176,9 @@ Public Class frmTest
 
             Try
                 ' "="+0D+0A(=CR+LF)、"="+0D(=CR)、"="+0A(=LF)は削除する
-                temp.Replace("=" & vbCrLf, "")
-                temp.Replace("=" & vbCr, "")
-                temp.Replace("=" & vbLf, "")
+                temp = temp.Replace("=" & vbCrLf, "")
+                temp = temp.Replace("=" & vbCr, "")
+                temp = temp.Replace("=" & vbLf, "")
                 '"+"は"=2B"へ変換する
                 temp = temp.Replace("+", "=2b")
                 '半角スペースは"=20"へ変換する

@@ -174,7 +174,7 @@ Module Module1
         Dim strPara As String = strEncodedPara
         ' Without the space, the repeated group in the regex would take both adjacent encoded
         ' words in one match and keep only the last capture, losing the first word. The inserted
-        ' space becomes preascii of the next pass and is trimmed when that preascii is appended.
+        ' space becomes preascii of the next pass and, being only whitespace, is dropped.
         strPara = strEncodedPara.Replace("?==?", "?= =?") 'MIMEデコード区切りが続いているときに半角スペース置き換え
 
         Dim sbResult As New StringBuilder
@@ -243,7 +243,7 @@ Module Module1
                     End If
                     If enc = "quoted-printable" Then
                         'QPデコードは連続するものを集めてまとめてデコードするため、中断ののちもバッファとして使う
-                        sbQuoted.Append(MIMEm.Groups("encodedtext").Value.ToString)
+                        sbQuoted.Append(strPara)
                         curCharset = charset
                     Else
                         ' A caller-given encoding is applied to the whole remaining text, not only
@@ -258,10 +258,9 @@ Module Module1
                             Dim abytResult As Byte() = System.Text.Encoding.GetEncoding("ascii").GetBytes(strPara)
                             ' 各文字をチェックする
                             Dim fch As Byte
-                            ' Only bytes at even offsets are inspected, and ASCII GetBytes has
-                            ' already replaced every non-ASCII character with "?". So the flag is
-                            ' set by an ESC byte, as found in ISO-2022-JP text.
-                            For i As Integer = 0 To abytResult.Length - 1 Step 2
+                            ' ASCII GetBytes has already replaced every non-ASCII character with
+                            ' "?". So the flag is set by an ESC byte, as found in ISO-2022-JP text.
+                            For i As Integer = 0 To abytResult.Length - 1
                                 fch = abytResult(i)
                                 If fch <> 27 AndAlso fch < &H80 Then
                                     'ESC以外の7ビット文字だったら処理をスキップして次へ
@@ -304,12 +303,19 @@ Module Module1
                 End If
 
                 ' Consecutive Q words are collected and decoded together, so a multibyte character
-                ' split across two words is decoded from one byte sequence. The preascii of a Q
-                ' word is not appended. The buffer is flushed with the charset of the last word
-                ' added.
+                ' split across two words is decoded from one byte sequence. A preascii that is not
+                ' only whitespace flushes the buffer and is appended. The buffer is flushed with the
+                ' charset of the last word added.
                 If rMIME = "quoted-printable" Then
+                    If Trim(MIMEm.Groups("preascii").Value) <> "" Then
+                        If sbQuoted.ToString <> "" Then
+                            sbResult.Append(Converter(sbQuoted.ToString, "quoted-printable", curCharset))
+                            sbQuoted.Clear()
+                        End If
+                        sbResult.Append(MIMEm.Groups("preascii").Value)
+                    End If
                     '多言語書き込みを可能にするためバイト逐次処理でデコードしていく。
-                    sbQuoted.Append(MIMEm.Groups("encodedtext").Value.ToString)
+                    sbQuoted.Append(MIMEm.Groups("encodedtext").Value.ToString.Replace("_", " "))
                     curCharset = rCharset
                 Else
                     'バファクリア、sbQuoted→sbResult
@@ -338,7 +344,7 @@ Module Module1
                         stOut = stOut.Substring(0, stOut.Length - 1)
                     End If
 
-                    sbResult.Append(Trim(MIMEm.Groups("preascii").Value) + Converter(stOut, rMIME, rCharset))
+                    sbResult.Append(If(Trim(MIMEm.Groups("preascii").Value) = "", "", MIMEm.Groups("preascii").Value) + Converter(stOut, rMIME, rCharset))
                 End If
             End If
 
@@ -362,8 +368,8 @@ Module Module1
         Return sbResult.ToString
     End Function
     ''' <summary>
-    ''' Same contract as Decode, but each encoded word is decoded on its own, preascii is kept
-    ''' untrimmed, and an empty encoded word does not count as one.
+    ''' Same contract as Decode, but each encoded word is decoded on its own, preascii is kept even
+    ''' when it is only whitespace, and an empty encoded word does not count as one.
     ''' </summary>
     Public Function Decode2(ByVal strEncodedPara As String, ByVal pMIME As String, ByVal pCharset As String) As String
         '2022.2.4発送メールの文字化け対策
@@ -418,7 +424,7 @@ Module Module1
                         Dim abytResult As Byte() = System.Text.Encoding.GetEncoding("ascii").GetBytes(strPara)
                         ' 各文字をチェックする
                         Dim fch As Byte
-                        For i As Integer = 0 To abytResult.Length - 1 Step 2
+                        For i As Integer = 0 To abytResult.Length - 1
                             fch = abytResult(i)
                             If fch <> 27 AndAlso fch < &H80 Then
                                 'ESC以外の7ビット文字だったら処理をスキップして次へ
@@ -506,9 +512,9 @@ Module Module1
             Dim strParts As String = ""
             Try
                 'System.Web.HttpUtilityからのデコードに必要な2文字区切りのための下処理
-                strWork.Replace("=" & vbCrLf, "")
-                strWork.Replace("=" & vbCr, "")
-                strWork.Replace("=" & vbLf, "")
+                strWork = strWork.Replace("=" & vbCrLf, "")
+                strWork = strWork.Replace("=" & vbCr, "")
+                strWork = strWork.Replace("=" & vbLf, "")
                 ' UrlDecode turns "+" into a space, so a literal "+" is first rewritten as "=2b".
                 ' Then every "=" becomes "%": "a=3Db+" goes to "a%3Db%2b", which decodes to
                 ' "a=b+".

@@ -26,6 +26,7 @@ Public Class frmSettingEnv
             TF = New StreamReader(ENVFILE, Encoding.GetEncoding("Shift-jis"))
             Do Until TF.Peek < 0
                 S = TF.ReadLine
+                If S.IndexOf(":") < 0 Then Continue Do
                 Tag = S.Substring(0, S.IndexOf(":"))
                 Select Case Tag.ToLower
                     Case "receivetimer"

@@ -274,9 +274,9 @@ NEXT_MAIL:
                 ElseIf e.Button = MouseButtons.Left Then
                     'シフトキーまたはコントロールキーが押されているときは複数選択なので処理しない
                     If Not (Control.ModifierKeys And Keys.Shift) = Keys.Shift And Not (Control.ModifierKeys And Keys.Control) = Keys.Control Then
-                        ' A left click on a multi-row selection leaves it unchanged and doesn't
+                        ' A left click inside a multi-row selection leaves it unchanged and doesn't
                         ' preview.
-                        If dgvMain.SelectedRows.Count > 1 Then
+                        If dgvMain.SelectedRows.Count > 1 AndAlso hti.RowIndex > -1 AndAlso dgvMain.Rows(hti.RowIndex).Selected Then
                             '複数選択時は何もしない
                         Else
                             If hti.RowIndex > -1 Then

@@ -1491,6 +1491,7 @@ Public Class frmNewMail
                 frmAlert.ShowDialog()
 
                 If frmAlert.YesNo = False Then
+                    frmAlert.Dispose()
                     Exit Sub
                 End If
 

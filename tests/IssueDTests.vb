@@ -66,6 +66,32 @@ Public Class IssueDTests
     End Sub
 
     <Fact>
+    Public Sub RebuiltIndexKeepsPlainTextBeforeEncodedWords()
+        App.Fresh()
+        Dim inbox As String = Path.Combine(Root, "acc1", "受信")
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                ' Q words (with "_" for a space) and B words, each after plain text, in Subject and From.
+                Dim b64 = Function(s As String) Convert.ToBase64String(Encoding.UTF8.GetBytes(s))
+                File.WriteAllText(Path.Combine(inbox, "202601010900001.txt"), "From: Taro =?UTF-8?Q?=E5=B1=B1_=E7=94=B0?= <taro@x.jp>" & vbCrLf &
+                    "Subject: Re: =?UTF-8?Q?=E3=81=82_=E3=81=84?=" & vbCrLf & vbCrLf & "body" & vbCrLf, Encoding.ASCII)
+                File.WriteAllText(Path.Combine(inbox, "202601010900002.txt"), "From: Hanako =?UTF-8?B?" & b64("花") & "?= <h@x.jp>" & vbCrLf &
+                    "Subject: Fw: =?UTF-8?B?" & b64("件名") & "?=" & vbCrLf & vbCrLf & "body" & vbCrLf, Encoding.ASCII)
+                main.treFolders.SelectedNode = Node(main, "\acc1\受信")
+                Pump()
+                main.インデックスの再作成ToolStripMenuItem.PerformClick()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        ' The space after the header's colon stays in front, as with a plain subject.
+        Dim lines = File.ReadAllLines(Path.Combine(inbox, "index.txt"), Encoding.UTF8).Select(Function(l) l.Split(","c)).ToArray()
+        Assert.Equal({" Re: あ い", "Taro 山 田 <taro@x.jp>"}, lines(0).Take(2))
+        Assert.Equal({" Fw: 件名", "Hanako 花 <h@x.jp>"}, lines(1).Take(2))
+    End Sub
+
+    <Fact>
     Public Sub FolderWithoutIndexIsRebuiltWhenOpened()
         App.Fresh()
         Dim inbox As String = Path.Combine(Root, "acc1", "受信")

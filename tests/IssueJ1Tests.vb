@@ -139,6 +139,9 @@ Public Class IssueJ1Tests
                 names = PutMails(main, "\acc1\受信", Mail("一通目", body:="本文1"), Mail("二通目", body:="本文2"),
                     Mail("三通目").Replace(Convert.ToBase64String(Encoding.UTF8.GetBytes("body")), Convert.ToBase64String(Encoding.GetEncoding("Shift_JIS").GetBytes("シフトJIS本文"))))
                 Dim dgv = Grid(main)
+                ' A click on the tree's empty space below the folders keeps the open folder.
+                Dim p = main.treFolders.PointToScreen(New Drawing.Point(20, main.treFolders.ClientSize.Height - 10))
+                Xdo("mousemove " & p.X & " " & p.Y, "click 1")
                 Click(dgv, 0)
                 Click(dgv, 0, MouseButtons.Left, 2)
                 Assert.Equal({"一通目"}, Opened().Select(Function(f) f.txtSubject.Text))

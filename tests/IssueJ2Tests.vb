@@ -50,12 +50,15 @@ Public Class IssueJ2Tests
                 ' No node is clicked: the new account is the selected one.
                 WhenShown(Of frmAccountEdit)(Sub(f)
                                                  listed = f.lstReplyTo.Items(0)
+                                                 f.lstReplyTo.SelectedIndex = 0
+                                                 f.btnDel.PerformClick()
                                                  f.txtAccount.Text = "acc2"
                                                  f.btnOK.PerformClick()
                                              End Sub)
                 main.アカウント編集EToolStripMenuItem.PerformClick()
                 Pump()
                 Assert.Equal("reply@localhost", listed)
+                Assert.Contains("ReplyToList:", ReadSjis("acc2\account.txt"))
                 Assert.True(Directory.Exists(Path.Combine(Root, "acc2", "受信")))
                 Assert.False(Directory.Exists(Path.Combine(Root, "acc1")))
                 Assert.Contains("\acc2\受信,0", ReadSjis("folders.txt"))

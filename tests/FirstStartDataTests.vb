@@ -1,5 +1,5 @@
-' Issue G: the data files a first start needs (src/data, copied beside the exe by the build).
-Public Class IssueGTests
+' The data files a first start needs (src/data, copied beside the exe by the build).
+Public Class FirstStartDataTests
 
     <Fact>
     Public Sub FirstStartOpensWithoutErrorBoxAndSettingsSave()

@@ -1,5 +1,5 @@
-' Issue D: CreateIndex (index.txt rebuilt from the mail files) and DeleteFolder (Delete key in the tree).
-Public Class IssueDTests
+' CreateIndex (index.txt rebuilt from the mail files) and DeleteFolder (Delete key in the tree).
+Public Class IndexRebuildAndFolderDeleteTests
 
     Private Shared Sub WriteMail(folder As String, name As String, subject As String, from As String)
         File.WriteAllText(Path.Combine(folder, name),

@@ -1,6 +1,6 @@
-' Issue J1: the mail list, folders, search and attachments, each job run from the window as a
+' The mail list, folders, search and attachments, each job run from the window as a
 ' user runs it.
-Public Class IssueJ1Tests
+Public Class MailListTests
 
     Private Shared Function Mail(subject As String, Optional from As String = "a@example.com", Optional body As String = "body",
                                  Optional headers As String = "", Optional attach As String = Nothing, Optional html As String = Nothing) As String

@@ -1,7 +1,7 @@
-' Issue F: jobs that failed under Mono (grid rows with more values than columns, the body transfer
+' Jobs that failed under Mono (grid rows with more values than columns, the body transfer
 ' encoding of a sent mail, body search by the file's stored name).
 
-Public Class IssueFTests
+Public Class MonoDifferenceTests
 
     ''' <summary>A received-style mail file (7-bit ISO-2022-JP) and its index line in the account's receive folder.</summary>
     Private Shared Sub PutMail(account As String, subject As String, body As String)
@@ -100,7 +100,7 @@ Public Class IssueFTests
         l.Start()
         Dim port As Integer = CType(l.LocalEndpoint, System.Net.IPEndPoint).Port
         l.Stop()
-        Dim maildir As String = Path.Combine(Path.GetTempPath(), "issuef-" & port)
+        Dim maildir As String = Path.Combine(Path.GetTempPath(), "monomail-" & port)
         Dim smtpd As System.Diagnostics.Process = System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo("/usr/bin/python3",
             "-m aiosmtpd -n -l 127.0.0.1:" & port & " -c aiosmtpd.handlers.Mailbox " & maildir) With {.UseShellExecute = False})
         Try

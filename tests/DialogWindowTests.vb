@@ -1,6 +1,6 @@
-' Issue C: frmPass, frmVersion, frmProperty, frmSettingFont2 and frmHTMLLink, each reached the way
+' frmPass, frmVersion, frmProperty, frmSettingFont2 and frmHTMLLink, each reached the way
 ' a user reaches it.
-Public Class IssueCTests
+Public Class DialogWindowTests
 
     ''' <summary>A font the chooser offers whose name Shift_JIS env.txt keeps as it is.</summary>
     Private Shared Function AsciiFont(f As frmSettingFont2) As String

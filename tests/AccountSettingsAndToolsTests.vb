@@ -1,5 +1,5 @@
-' Issue J2: accounts, address book, settings, print preview and page setup, text tools and help, each as a user runs it.
-Public Class IssueJ2Tests
+' Accounts, address book, settings, print preview and page setup, text tools and help, each as a user runs it.
+Public Class AccountSettingsAndToolsTests
 
     ''' <summary>The tree node at fullPath, selected as a click would.</summary>
     Private Shared Function SelectNode(main As frmMain, fullPath As String) As TreeNode

@@ -1,8 +1,8 @@
-' Issue [E]: frmMain controls whose events reached no code. Each test starts the job from the
+' The frmMain controls whose events reached no code. Each test starts the job from the
 ' control the user uses (menu item, toolbar button, timer, drag) and checks what it ends in.
 
 <Collection("mail")>
-Public Class IssueETests
+Public Class ControlEventTests
 
     ''' <summary>The node under the root with the given path of texts.</summary>
     Private Shared Function Node(main As frmMain, ParamArray names() As String) As TreeNode

@@ -1,8 +1,8 @@
-' Issue [I]: plain slips that gave a wrong result on good input. Each test goes through the
+' Plain slips that gave a wrong result on good input. Each test goes through the
 ' program's own window, menu or receive path and fails without its mend.
 
 <Collection("mail")>
-Public Class IssueITests
+Public Class PlainSlipTests
 
     ''' <summary>
     ''' Receive jobs (4): sort rules from sort.txt applied while receiving from a local dovecot.
@@ -181,7 +181,7 @@ Public Class IssueITests
     End Sub
 
     Private Shared Function AttachFile(name As String) As String
-        Dim p = Path.Combine(Root, "issuei", name)
+        Dim p = Path.Combine(Root, "slips", name)
         Directory.CreateDirectory(Path.GetDirectoryName(p))
         File.WriteAllText(p, "attached " & name)
         Return p

@@ -1,4 +1,4 @@
-' Issue H: the mail jobs end to end against real local servers (tests/mailservers.sh: dovecot
+' The mail jobs end to end against real local servers (tests/mailservers.sh: dovecot
 ' POP3 on 127.0.0.1:1110, pop3s on localhost:1995, aiosmtpd SMTP on 127.0.0.1:2525 storing
 ' into the Maildir that dovecot serves for the user "test").
 
@@ -70,7 +70,7 @@ Public Class MailCollection
 End Class
 
 ''' <summary>What the mail tests share: mails for the server, the program's windows and files.</summary>
-Friend Module IssueHMail
+Friend Module LocalMail
 
     ''' <summary>A mail to test@localhost, ISO-2022-JP text.</summary>
     Public Function Mail(subject As String, body As String, Optional from As String = "sender@example.com") As String
@@ -202,7 +202,7 @@ End Module
 
 ''' <summary>Receive (受信), with a charset, at start, on the timer, and the server window.</summary>
 <Collection("mail")>
-Public Class IssueHReceiveTests
+Public Class ReceiveTests
 
     <Fact>
     Public Sub ReceiveShowsProgressListsNewMailsAndTakesNoneTwice()
@@ -475,7 +475,7 @@ End Class
 
 ''' <summary>New mail, reply, reply all, forward, draft and HTML mail, sent and received back.</summary>
 <Collection("mail")>
-Public Class IssueHSendTests
+Public Class SendTests
 
     <Fact>
     Public Sub NewMailReachesServerWithRecipientsAndAttachmentAndIsKeptInSendFolder()

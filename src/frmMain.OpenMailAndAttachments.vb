@@ -102,9 +102,9 @@ Partial Public Class frmMain
                         PreviewMail(Nothing, Nothing, Nothing, Nothing, booHTML, "", DGVrow.Index, False)
                     End If
 
-                    Dim XXX3 As New MailOpen(f_read, strMIMEH, strCodeH)
-                    Dim XXX As New DecodeMail(XXX3, "", strCodeB, strCodeA, strMIMEB, strMIMEA)
-                    Dim newF As New frmNewMail(strFilePath, XXX, strAccount)
+                    Dim objMail As New MailOpen(f_read, strMIMEH, strCodeH)
+                    Dim objDecode As New DecodeMail(objMail, "", strCodeB, strCodeA, strMIMEB, strMIMEA)
+                    Dim newF As New frmNewMail(strFilePath, objDecode, strAccount)
                     newF.Text = newF.txtSubject.Text
 
                     'フォントを継承します
@@ -115,19 +115,19 @@ Partial Public Class frmMain
                     Select Case intType
                         Case 0, 5
                             '表示のみの場合
-                            intPosi = XXX3.from.LastIndexOf("<")
+                            intPosi = objMail.from.LastIndexOf("<")
                             If intPosi > -1 Then
-                                newF.lblFrom1.Text = XXX3.from.Substring(0, intPosi).Replace("""", "")
-                                newF.lblFrom2.Text = XXX3.from.Substring(intPosi, XXX3.from.Length - intPosi).Replace(">", "").Replace("<", "")
+                                newF.lblFrom1.Text = objMail.from.Substring(0, intPosi).Replace("""", "")
+                                newF.lblFrom2.Text = objMail.from.Substring(intPosi, objMail.from.Length - intPosi).Replace(">", "").Replace("<", "")
                             Else
                                 newF.lblFrom1.Text = ""
-                                newF.lblFrom2.Text = XXX3.from.Replace("<", "").Replace(">", "")
+                                newF.lblFrom2.Text = objMail.from.Replace("<", "").Replace(">", "")
                             End If
-                            newF.Text = Trim(XXX3.subject)
+                            newF.Text = Trim(objMail.subject)
                             newF.lblDatetime.Text = DGVrow.Cells("clmReceiveDay").Value.ToString
-                            newF.txtAddress.Text = ModifyAddress(XXX3.to1)
-                            newF.txtCC.Text = ModifyAddress(XXX3.Cc)
-                            newF.txtSubject.Text = Trim(XXX3.subject)
+                            newF.txtAddress.Text = ModifyAddress(objMail.to1)
+                            newF.txtCC.Text = ModifyAddress(objMail.Cc)
+                            newF.txtSubject.Text = Trim(objMail.subject)
                             Dim FMail As Integer = FreeFile()
                             newF.webMain1.Source = New System.Uri(strHtmlFile)
                             If booHTML Then
@@ -160,11 +160,11 @@ Partial Public Class frmMain
                                 newF.tsbType.Image = My.Resources.html
                                 newF.tslSending.Text = "現在の作成モード:TEXT"
 
-                                newF.txtMain.Text = XXX.MailBody
+                                newF.txtMain.Text = objDecode.MailBody
                             End If
-                            newF.MessageID = XXX3.MessageID
-                            newF.MessageID_2 = XXX3.MessageID_2
-                            newF.References = XXX3.References
+                            newF.MessageID = objMail.MessageID
+                            newF.MessageID_2 = objMail.MessageID_2
+                            newF.References = objMail.References
                         Case 1, 6
                             '返信設定取り込み
                             Dim strAccountInfo1 As String() = ReadSettings(ROOTPATH & "\" & strAccount & "\account.txt", "SenderName,ReplyTo").Split(",")
@@ -173,32 +173,32 @@ Partial Public Class frmMain
                                 newF.lblFrom2.Text = strAccountInfo1(1)
                             End If
                             Dim strResult = strReturnPrefix
-                            strResult = strResult.Replace("<送信者名>", XXX3.from)
+                            strResult = strResult.Replace("<送信者名>", objMail.from)
                             strResult = strResult.Replace("<受信者名>", strAccountInfo1(0))
                             strResult = strResult.Replace("<受信日時>", Trim(CStr(DGVrow.Cells("clmReceiveDay").Value)))
                             strResult = strResult.Replace("<件名>", Trim(CStr(DGVrow.Cells("clmSubject").Value)))
                             strResult = strResult.Replace("<改行>", vbCrLf)
                             newF.lblDatetime.Text = ""
                             '返信の処理
-                            If XXX3.replyto <> "" Then
-                                newF.txtAddress.Text = ModifyAddress(XXX3.replyto)
+                            If objMail.replyto <> "" Then
+                                newF.txtAddress.Text = ModifyAddress(objMail.replyto)
                             Else
-                                If XXX3.from <> "" Then
-                                    newF.txtAddress.Text = ModifyAddress(XXX3.from)
+                                If objMail.from <> "" Then
+                                    newF.txtAddress.Text = ModifyAddress(objMail.from)
                                 Else
-                                    newF.txtAddress.Text = ModifyAddress(XXX3.returnpath)
+                                    newF.txtAddress.Text = ModifyAddress(objMail.returnpath)
                                 End If
                             End If
                             'TO/CCの処理
-                            If booAll Then newF.txtCC.Text = ModifyAddress(XXX3.to1) & ModifyAddress(XXX3.Cc)
+                            If booAll Then newF.txtCC.Text = ModifyAddress(objMail.to1) & ModifyAddress(objMail.Cc)
 
                             newF.Text = "返信"
-                            If Not Trim(XXX3.subject).StartsWith(strReturnSubject) And Not Trim(XXX3.subject).ToLower.StartsWith("re.") And Not Trim(XXX3.subject).ToLower.StartsWith("re:") Then
-                                newF.txtSubject.Text = strReturnSubject & Trim(XXX3.subject)
+                            If Not Trim(objMail.subject).StartsWith(strReturnSubject) And Not Trim(objMail.subject).ToLower.StartsWith("re.") And Not Trim(objMail.subject).ToLower.StartsWith("re:") Then
+                                newF.txtSubject.Text = strReturnSubject & Trim(objMail.subject)
                             Else
-                                newF.txtSubject.Text = Trim(XXX3.subject)
+                                newF.txtSubject.Text = Trim(objMail.subject)
                             End If
-                            newF.txtMain.Text = vbCrLf & strResult & vbCrLf & strReturnQuote & XXX.MailBody.Replace(vbCrLf, vbCrLf & strReturnQuote)
+                            newF.txtMain.Text = vbCrLf & strResult & vbCrLf & strReturnQuote & objDecode.MailBody.Replace(vbCrLf, vbCrLf & strReturnQuote)
                             If f_Signature <> "" Then
                                 If intSignaturePosi = 0 Then
                                     newF.txtMain.Text += vbCrLf & vbCrLf & f_Signature
@@ -206,9 +206,9 @@ Partial Public Class frmMain
                                     newF.txtMain.Text = vbCrLf & vbCrLf & f_Signature & vbCrLf & newF.txtMain.Text
                                 End If
                             End If
-                            newF.MessageID = XXX3.MessageID
-                            newF.MessageID_2 = XXX3.MessageID_2
-                            newF.References = XXX3.References
+                            newF.MessageID = objMail.MessageID
+                            newF.MessageID_2 = objMail.MessageID_2
+                            newF.References = objMail.References
                             newF.txtMain.BringToFront()
 
                             If booHTML Then
@@ -228,15 +228,15 @@ Partial Public Class frmMain
                                 newF.lblFrom2.Text = strAccountInfo1(1)
                             End If
                             Dim strResult = strForwardPrefix
-                            strResult = strResult.Replace("<送信者名>", XXX3.from)
+                            strResult = strResult.Replace("<送信者名>", objMail.from)
                             strResult = strResult.Replace("<受信者名>", strAccountInfo1(0))
                             strResult = strResult.Replace("<受信日時>", Trim(CStr(DGVrow.Cells("clmReceiveDay").Value)))
                             strResult = strResult.Replace("<件名>", Trim(CStr(DGVrow.Cells("clmSubject").Value)))
                             strResult = strResult.Replace("<改行>", vbCrLf)
                             newF.Text = "転送"
                             newF.lblDatetime.Text = ""
-                            newF.txtSubject.Text = strForwardSubject & Trim(XXX3.subject)
-                            newF.txtMain.Text = vbCrLf & strResult & vbCrLf & strForwardQuote & XXX.MailBody.Replace(vbCrLf, vbCrLf & strForwardQuote)
+                            newF.txtSubject.Text = strForwardSubject & Trim(objMail.subject)
+                            newF.txtMain.Text = vbCrLf & strResult & vbCrLf & strForwardQuote & objDecode.MailBody.Replace(vbCrLf, vbCrLf & strForwardQuote)
                             If f_Signature <> "" Then
                                 If intSignaturePosi = 0 Then
                                     newF.txtMain.Text += vbCrLf & vbCrLf & f_Signature
@@ -261,12 +261,12 @@ Partial Public Class frmMain
                     If intType <> 1 And intType <> 6 Then
                         '返信のときは添付ファイルをコピーしない
                         '一覧を作る
-                        Dim ContentIDS As String() = XXX.ContentIDS.ToString.Split(" ")
+                        Dim ContentIDS As String() = objDecode.ContentIDS.ToString.Split(" ")
                         Try
-                            If XXX.AttachNamesJ.Count >= 0 Then
-                                For I As Integer = 0 To XXX.AttachNamesJ.Count - 1
-                                    If XXX.AttachNamesJ.Item(I) <> "" Then
-                                        Dim lvi As New ListViewItem(XXX.AttachNamesJ.Item(I).ToString)
+                            If objDecode.AttachNamesJ.Count >= 0 Then
+                                For I As Integer = 0 To objDecode.AttachNamesJ.Count - 1
+                                    If objDecode.AttachNamesJ.Item(I) <> "" Then
+                                        Dim lvi As New ListViewItem(objDecode.AttachNamesJ.Item(I).ToString)
                                         lvi.Tag = ContentIDS(I)
 
                                         newF.lvwAttach.Items.Add(lvi)
@@ -278,10 +278,10 @@ Partial Public Class frmMain
                         End Try
                     End If
 
-                    XXX3.Dispose()
-                    XXX.Dispose()
-                    XXX3 = Nothing
-                    XXX = Nothing
+                    objMail.Dispose()
+                    objDecode.Dispose()
+                    objMail = Nothing
+                    objDecode = Nothing
                     GC.Collect()
 
                     newF.Show()
@@ -359,8 +359,8 @@ Partial Public Class frmMain
                 End While
                 FileIn.Close()
                 FileIn = Nothing
-                Dim XXX3 As New MailOpen(f_read, "", "")
-                Dim XXX As New DecodeMail3(XXX3, str_CID, "", strCode, "", strMIME)
+                Dim objMail As New MailOpen(f_read, "", "")
+                Dim objDecode As New DecodeMail3(objMail, str_CID, "", strCode, "", strMIME)
 
                 Dim attachIndex As Integer = 0
                 Dim selectIndexCount As Integer = 0
@@ -376,19 +376,19 @@ Partial Public Class frmMain
                     '添付ファイル
                     If Not booHTMLConv Then
                         If strProgramPath = "" Then
-                            ShellProcess.Start(XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
+                            ShellProcess.Start(objDecode.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
                         Else
-                            ShellProcess.Start(strProgramPath, XXX.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
+                            ShellProcess.Start(strProgramPath, objDecode.OpenAttach(strFN, "", strFileName, attachIndex, selectIndexCount))
                         End If
                     Else
                         'HTMLを表示します
                         attachIndex = -1
-                        Dim fileR As String = XXX.OpenAttach(strFN, "", strFileName, -1, 0)
-                        If XXX.HTML_Charset = "" Then
+                        Dim fileR As String = objDecode.OpenAttach(strFN, "", strFileName, -1, 0)
+                        If objDecode.HTML_Charset = "" Then
                             FileIn = New StreamReader(fileR, System.Text.Encoding.GetEncoding(DEFAULTRECEIVECODE))
                         Else
                             Try
-                                FileIn = New StreamReader(fileR, System.Text.Encoding.GetEncoding(XXX.HTML_Charset))
+                                FileIn = New StreamReader(fileR, System.Text.Encoding.GetEncoding(objDecode.HTML_Charset))
                             Catch ex As Exception
                                 FileIn = New StreamReader(fileR, System.Text.Encoding.GetEncoding(DEFAULTRECEIVECODE))
                             End Try
@@ -423,10 +423,10 @@ Partial Public Class frmMain
                 Next
                 dimTAG = Nothing
                 dimNAME = Nothing
-                XXX3.Dispose()
-                XXX.Dispose()
-                XXX3 = Nothing
-                XXX = Nothing
+                objMail.Dispose()
+                objDecode.Dispose()
+                objMail = Nothing
+                objDecode = Nothing
                 GC.Collect()
 
 

@@ -159,9 +159,9 @@ Public Class frmServer
                 Catch ex As Exception
                 End Try
             Catch ex As Exception
+                If objsr IsNot Nothing Then objsr.Close()
                 ' The file is rewritten empty, so the next listing starts from an empty file.
                 ' FileClose with no arguments closes every file opened with FileOpen.
-                If objsr IsNot Nothing Then objsr.Close()
                 MsgBox("サーバーファイル(server.txt)の読み込みに失敗しました。" & vbCrLf & ex.Message)
                 Dim flNum As Integer
                 flNum = FreeFile()

@@ -370,6 +370,9 @@ Public Class ReceiveMail
                     ' No -ERR check on body lines, because a message line may itself begin with
                     ' "-ERR".
                     recMsg = ReadLine(False)
+                    ' A dropped or timed-out connection gives Nothing: this mail is left unsaved
+                    ' and the run ends with an error.
+                    If recMsg Is Nothing Then retError = "RETRエラー" : Exit For
                     ' Lets the cancel button set CANCELED while a long body is being read.
                     System.Windows.Forms.Application.DoEvents()
                     ' A lone "." ends the multi-line RETR reply.
@@ -445,6 +448,7 @@ Public Class ReceiveMail
                             End If
 
                             recMsg = ReadLine(False)
+                            If recMsg Is Nothing Then retError = "RETRエラー" : Exit For
                             System.Windows.Forms.Application.DoEvents()
                             If recMsg = "." Then
                                 Exit Do
@@ -511,8 +515,9 @@ Public Class ReceiveMail
                         strDataBuf &= m.MessageID & ","
                         ' arrMailNumOfUID is indexed by intCount, which counts every LIST entry
                         ' including skipped ones (see the increment after the If). This keeps
-                        ' field 6 on the UID of the same LIST position as recNo.
-                        strDataBuf &= arrMailNumOfUID(intCount).ToString & ","
+                        ' field 6 on the UID of the same LIST position as recNo. When the server
+                        ' refused UIDL the list is empty and field 6 stays empty.
+                        strDataBuf &= If(intCount < arrMailNumOfUID.Count, arrMailNumOfUID(intCount).ToString, "") & ","
                         strDataBuf &= strNewFolgerID & "," & strNewFolgerBC & ",0,"
                         strDataBuf &= dm2.AttachNamesJ & ","
                         strDataBuf &= m.References.Replace(",", "<COMMA>").Replace("，", "<COMMA>")
@@ -976,6 +981,7 @@ Public Class ReceiveMail
                 End If
 
                 recMsg = ReadLine(False)
+                If recMsg Is Nothing Then Return False
                 System.Windows.Forms.Application.DoEvents()
 
                 If recMsg = "." Then
@@ -1224,6 +1230,7 @@ Public Class ReceiveMail
                     End If
 
                     recMsg = ReadLine(False)
+                    If recMsg Is Nothing Then Return False
                     System.Windows.Forms.Application.DoEvents()
 
                     If recMsg = "." Then
@@ -1336,7 +1343,7 @@ Public Class ReceiveMail
                 strDataBuf &= strSaveFileName & ","
                 strDataBuf &= m.MessageID & ","
                 ' Same field layout and UID alignment as the index line written in GetMail.
-                strDataBuf &= arrMailNumOfUID(intCount).ToString & ","
+                strDataBuf &= If(intCount < arrMailNumOfUID.Count, arrMailNumOfUID(intCount).ToString, "") & ","
                 strDataBuf &= strNewFolgerID & "," & strNewFolgerBC & ",0,"
                 '2005.12.02 添付ファイル名追加
                 strDataBuf &= dm8.AttachNamesJ & ","
@@ -1477,6 +1484,8 @@ Public Class ReceiveMail
     ''' <summary>
     ''' With ErrCheck an -ERR/+ERR reply is shown but still returned. Callers make their own +OK
     ''' test. If the read throws, for example on timeout, "" is returned and that test fails.
+    ''' A body line (ErrCheck False) that cannot be read comes back as Nothing, as at a closed
+    ''' connection, so the body loops stop.
     ''' </summary>
     Private Function ReadLine(Optional ByVal ErrCheck As Boolean = True) As String
         Dim buffer As String = ""
@@ -1491,6 +1500,7 @@ Public Class ReceiveMail
 
         Catch ex As Exception
             MsgBox("メッセージ応答エラー" & vbCrLf & ex.Message)
+            If ErrCheck = False Then buffer = Nothing
         End Try
 
         Return buffer

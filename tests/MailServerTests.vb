@@ -85,6 +85,49 @@ Friend Module LocalMail
                body & vbCrLf
     End Function
 
+    ''' <summary>
+    ''' A POP3 server on 127.0.0.1:port for what dovecot does not do: it serves mail as message 1,
+    ''' answers UIDL with -ERR and, with drop, closes the connection after the first line of RETR's
+    ''' mail. It answers one session after another until the returned listener is stopped.
+    ''' </summary>
+    Public Function ScriptedPop3(port As Integer, mail As String, Optional drop As Boolean = False) As Net.Sockets.TcpListener
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, port)
+        l.Start()
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using c = l.AcceptTcpClient()
+                            Dim r As New StreamReader(c.GetStream(), Encoding.ASCII)
+                            Dim w As New StreamWriter(c.GetStream(), Encoding.ASCII) With {.AutoFlush = True, .NewLine = vbCrLf}
+                            w.WriteLine("+OK ready")
+                            Dim cmd As String = r.ReadLine()
+                            Do While cmd IsNot Nothing AndAlso cmd <> "QUIT"
+                                If cmd = "LIST" Then
+                                    w.Write("+OK" & vbCrLf & "1 " & mail.Length & vbCrLf & "." & vbCrLf)
+                                ElseIf cmd = "UIDL" Then
+                                    w.WriteLine("-ERR no UIDL")
+                                ElseIf cmd.StartsWith("RETR") AndAlso drop Then
+                                    w.Write("+OK" & vbCrLf & mail.Substring(0, mail.IndexOf(vbCrLf) + 2))
+                                    Exit Do
+                                ElseIf cmd.StartsWith("RETR") Then
+                                    w.Write("+OK" & vbCrLf & mail & "." & vbCrLf)
+                                Else
+                                    w.WriteLine("+OK")
+                                End If
+                                cmd = r.ReadLine()
+                            Loop
+                            If cmd = "QUIT" Then w.WriteLine("+OK")
+                        End Using
+                    Loop
+                Catch ex As Exception
+                    ' The listener was stopped.
+                End Try
+            End Sub) With {.IsBackground = True}
+        t.Start()
+        Return l
+    End Function
+
     ''' <summary>"=?ISO-2022-JP?B?...?=" of text.</summary>
     Public Function JisWord(text As String) As String
         Return "=?ISO-2022-JP?B?" & Convert.ToBase64String(Encoding.GetEncoding("ISO-2022-JP").GetBytes(text)) & "?="
@@ -328,6 +371,50 @@ Public Class ReceiveTests
         ' POP3 の -ERR がそのまま利用者に示される
         Assert.StartsWith("メッセージ応答エラー" & vbCrLf & "-ERR", Boxes.Single())
         Assert.StartsWith("自動受信OFF", status)
+    End Sub
+
+    ''' <summary>
+    ''' A server that refuses UIDL: 受信 and the server window still save and index its mail, with
+    ''' no UID. A connection that drops inside a mail ends the receive with an error and saves
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub ServerWithoutUidlAndDroppedConnection()
+        App.Fresh()
+        Dim status As String = ""
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1", popPort:="1112")
+                Dim pop = ScriptedPop3(1112, Mail(JisWord("UIDLなし"), "x"))
+                Try
+                    ReceiveNow(main)
+                    CloseNewMessage()
+                    main.tsbServer.PerformClick()
+                    Pump()
+                    Dim sv = Shown(Of frmServer).Single()
+                    CType(sv.Controls.Find("dgvServer", True).Single(), DataGridView).Rows(0).Selected = True
+                    sv.tsbReceive.PerformClick()
+                    sv.btnOK.PerformClick()
+                    WaitFor(Function() sv.IsDisposed OrElse Not sv.Visible)
+                    WaitReceived()
+                    CloseNewMessage()
+                Finally
+                    pop.Stop()
+                End Try
+                pop = ScriptedPop3(1112, Mail(JisWord("途中で切断"), "x"), drop:=True)
+                Try
+                    ReceiveNow(main)
+                    status = main.tbsUnder1.Text
+                Finally
+                    pop.Stop()
+                End Try
+            End Sub)
+        Dim lines = Index("acc1", FOLDERRECEIVE)
+        Assert.Equal({"UIDLなし", "UIDLなし"}, lines.Select(Function(l) l.Split(","c)(0)))
+        Assert.Equal({"", ""}, lines.Select(Function(l) l.Split(","c)(6)))
+        Assert.Equal(2, Directory.GetFiles(Path.Combine(Root, "acc1", FOLDERRECEIVE), "2*.txt").Length)
+        Assert.Equal("自動受信OFF  RETRエラー", status)
     End Sub
 
     <Fact>

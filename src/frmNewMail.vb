@@ -541,14 +541,13 @@ Public Class frmNewMail
 
                         sw.Append(sEncode & vbCrLf)
 
-                        sw.Append(vbCrLf & "--" & strBroundary & "--" & vbCrLf)
-
 
                         strAttachNames &= " " & lviItem.Text
 
                     End If
 
                 Next
+                sw.Append(vbCrLf & "--" & strBroundary & "--" & vbCrLf)
             End If
 
             'ここから保存
@@ -1526,7 +1525,7 @@ Public Class frmNewMail
             If IsNothing(webMain1.Source) = True Then
                 strFilePathHTML = strPath & "\" & "temp.html"
             Else
-                strFilePathHTML = webMain1.Source.AbsolutePath
+                strFilePathHTML = webMain1.Source.LocalPath
             End If
 
             intFile = FreeFile()
@@ -1618,6 +1617,8 @@ Public Class frmNewMail
                         strAll = stre.ReadToEnd()
                     End While
 
+                    ' The file is written back below in the charset it was read in.
+                    Dim encHTML As System.Text.Encoding = stre.CurrentEncoding
                     stre.Close()
                     stre = Nothing
 
@@ -1631,7 +1632,7 @@ Public Class frmNewMail
                         End If
                     Next
 
-                    Dim sw As StreamWriter = New StreamWriter(strAttachFileName)
+                    Dim sw As StreamWriter = New StreamWriter(strAttachFileName, False, encHTML)
                     sw.Write(strAll)
 
                     sw.Close()
@@ -1782,6 +1783,8 @@ Public Class frmNewMail
                             'まず、読み込む
                             strDisp = stre.ReadToEnd()
                         End While
+                        ' The file is written back below in the charset it was read in.
+                        Dim encHTML As System.Text.Encoding = stre.CurrentEncoding
                         stre.Close()
                         stre = Nothing
 
@@ -1798,7 +1801,7 @@ Public Class frmNewMail
                             Next
 
 
-                            Dim sw As StreamWriter = New StreamWriter(strTmp)
+                            Dim sw As StreamWriter = New StreamWriter(strTmp, False, encHTML)
                             sw.Write(strDisp)
 
                             sw.Close()

@@ -129,7 +129,7 @@ Public Class MailListTests
     Public Sub MailOpensByDoubleClickMenuEncodingFileNameAndAsFile()
         App.Fresh()
         Dim names As String() = Nothing
-        Dim outside As String = Path.Combine(Path.GetTempPath(), "j1outside.txt")
+        Dim outside As String = Path.Combine(Path.GetTempPath(), "j1 外.txt")
         File.WriteAllText(outside, Mail("外のメール", body:="外の本文"))
         RunUI(
             Sub()
@@ -162,9 +162,16 @@ Public Class MailListTests
                 AnswerFileDialog(main.OpenFileDialog1, outside)
                 main.ファイル名を指定して開くFToolStripMenuItem.PerformClick()
                 Pump()
-                Dim fromFile = Opened().Single(Function(f) f.Text = "j1outside.txt")
+                Dim fromFile = Opened().Single(Function(f) f.Text = "j1 外.txt")
                 Assert.Equal("外のメール", fromFile.txtSubject.Text)
                 Assert.Contains("外の本文", fromFile.txtMain.Text)
+                ' Its HTML view shown, hidden and shown again: the temp folder is named after the file.
+                For i As Integer = 1 To 3
+                    If Not fromFile.tsbHTML.Checked Then WhenShown(Of frmAlertHTML)(Sub(f) f.btnYes.PerformClick())
+                    fromFile.tsbHTML.PerformClick()
+                    Pump()
+                Next
+                Assert.True(fromFile.tsbHTML.Checked)
                 main.メールファイルを開くWToolStripMenuItem.PerformClick()
                 Assert.Equal({Path.Combine(Root, "acc1", "受信", names(2))}, Shelled())
             End Sub)

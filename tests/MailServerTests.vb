@@ -684,6 +684,8 @@ Public Class SendTests
     <Fact>
     Public Sub DraftIsSavedToSaveFolder()
         App.Fresh()
+        File.WriteAllText(Path.Combine(Root, "a1.txt"), "one")
+        File.WriteAllText(Path.Combine(Root, "a2.txt"), "two")
         RunUI(
             Sub()
                 Dim main = StartMain()
@@ -691,15 +693,25 @@ Public Class SendTests
                 c.txtAddress.Text = "someone@example.com"
                 c.txtSubject.Text = "下書き"
                 c.txtMain.Text = "途中まで"
+                For Each a In {"a1.txt", "a2.txt"}
+                    AnswerFileDialog(c.OpenFileDialogAttach, Path.Combine(Root, a))
+                    c.btnAttach.PerformClick()
+                    Pump()
+                Next
                 c.tsbSave.PerformClick()
                 Pump()
                 Assert.True(c.IsDisposed)
             End Sub)
         Dim saved = Index("acc1", FOLDERSAVE).Single()
         Assert.StartsWith("下書き,", saved)
-        Dim mo As New MailOpen(String.Join(vbCrLf, ReadSjis(Path.Combine("acc1", FOLDERSAVE, saved.Split(","c)(4)))), "", "")
+        Dim text As String = String.Join(vbCrLf, ReadSjis(Path.Combine("acc1", FOLDERSAVE, saved.Split(","c)(4))))
+        Dim mo As New MailOpen(text, "", "")
         Assert.Equal("下書き", mo.subject.Trim())
         Assert.Contains("someone@example.com", mo.to1)
+        ' Both attachments stand inside the multipart body: its one closing boundary comes last.
+        Assert.Equal("a1.txt a2.txt", New DecodeMail2(mo, "").AttachNames.Trim())
+        Assert.Equal(1, text.Split({"--" & mo.boundary & "--"}, StringSplitOptions.None).Length - 1)
+        Assert.EndsWith("--" & mo.boundary & "--", text.TrimEnd())
         Assert.Empty(Boxes)
     End Sub
 

@@ -82,7 +82,9 @@ Public Class DecodeMail
                     If CodeA <> "" Then
                         strCod = CodeA
                     Else
-                        strCod = "us-ascii"
+                        ' DecodeUUEncode gives one character (0 to 255) a byte, which iso-8859-1
+                        ' turns back into the same byte.
+                        strCod = "iso-8859-1"
                     End If
                     If MIMEA <> "" Then
                         strMime = MIMEA
@@ -105,8 +107,6 @@ Public Class DecodeMail
                             Exit Sub
                         End Try
                     Else
-                        ' With the us-ascii default, characters above 127 in the decoded text
-                        ' become '?' bytes.
                         myBytes = System.Text.Encoding.GetEncoding(strCod).GetBytes(DecodeUUEncode(Trim(myMatchUU.Groups("content").Value)))
                     End If
                     strConAtt = ""

@@ -74,11 +74,12 @@ Public Class DecodeMail3
                     Dim dc() As Byte
                     Dim CodeStr0 As String
                     ' In the uuencoded path the part's own charset is ignored: only CodeA or
-                    ' us-ascii is used.
+                    ' iso-8859-1 is used. iso-8859-1 turns each decoded character (0 to 255) back
+                    ' into the same byte.
                     If CodeA <> "" Then
                         CodeStr0 = CodeA
                     Else
-                        CodeStr0 = "us-ascii"
+                        CodeStr0 = "iso-8859-1"
                     End If
 
                     Dim MIMEStr0 As String

@@ -887,7 +887,7 @@ Module Module1
 
                     BinStr = BinStrDat.Substring(i, 8)
                     Try
-                        sbResult.Append(Chr(Convert.ToInt32(BinStr, 2)))
+                        sbResult.Append(ChrW(Convert.ToInt32(BinStr, 2)))
                     Catch ex As Exception
 
                     End Try

@@ -451,26 +451,26 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' The mail path joins the selected folder with the file name of the first selected row, so a
-    ''' node and at least one selected row are required.
+    ''' The mail path joins the selected folder with the file name of the first selected row. With
+    ''' no row selected nothing opens.
     ''' </summary>
     Private Sub 開くOToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 開くOToolStripMenuItem.Click
         'ファイルを関連付けによって開く
-        AttachFileOpen(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, "", "", "")
+        If dgvMain.SelectedRows.Count > 0 Then AttachFileOpen(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, "", "", "")
     End Sub
 
     Private Sub プログラムをから開くQToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles プログラムをから開くQToolStripMenuItem.Click
         'プログラムを選択して開く
         Dim dr As DialogResult = OpenFileDialog1.ShowDialog
         ' Only Cancel stops here; any other result opens the attachment with the chosen program.
-        If dr <> DialogResult.Cancel Then
+        If dr <> DialogResult.Cancel AndAlso dgvMain.SelectedRows.Count > 0 Then
             Dim proP As String = OpenFileDialog1.FileName
             AttachFileOpen(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, proP, "", "")
         End If
     End Sub
 
     Private Sub 保存SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 保存SToolStripMenuItem.Click
-        SaveAttach(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, SaveFileDialogAttach)
+        If dgvMain.SelectedRows.Count > 0 Then SaveAttach(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, SaveFileDialogAttach)
     End Sub
 
     Private Sub txtMain1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMain1.Click

@@ -396,6 +396,8 @@ Partial Public Class frmMain
                         While FileIn.Peek() >= 0
                             f_read = FileIn.ReadToEnd()
                         End While
+                        ' The file is written back in the charset it was read in, which its HTML declares.
+                        Dim encHTML As System.Text.Encoding = FileIn.CurrentEncoding
                         FileIn.Close()
                         FileIn = Nothing
 
@@ -406,7 +408,7 @@ Partial Public Class frmMain
                                     f_read = f_read.Replace("CID:" & dimTAG.Item(I).ToString, dimNAME.Item(I))
                                 End If
                             Next
-                            Dim writer2 As New StreamWriter(fileR)
+                            Dim writer2 As New StreamWriter(fileR, False, encHTML)
                             writer2.Write(f_read)
                             writer2.Close()
                             writer2 = Nothing

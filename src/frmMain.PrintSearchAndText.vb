@@ -232,7 +232,7 @@ Partial Public Class frmMain
     Private Sub エンコードを指定して開くEToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles エンコードを指定して開くEToolStripMenuItem2.Click
         Dim form As New frmEncodingA
         form.ShowDialog()
-        If form.Code_Attach <> "9999" Then
+        If form.Code_Attach <> "9999" AndAlso dgvMain.SelectedRows.Count > 0 Then
             Call AttachFileOpen(lvwAttach, ROOTPATH & treFolders.SelectedNode.FullPath & "\" & dgvMain("clmFileName", dgvMain.SelectedRows(0).Index).Value, "", form.MIME_Attach, form.Code_Attach)
         End If
         form.Dispose()

@@ -237,6 +237,57 @@ Public Class MailListTests
         Assert.Contains("AlertOpenAttach:0", ReadSjis("env.txt"))
     End Sub
 
+    <Fact>
+    Public Sub AttachmentsKeepTheirBytesAndCharsetAndWaitForASelectedMail()
+        App.Fresh()
+        Dim sjisHtml As String = "<html><head><meta http-equiv=""Content-Type"" content=""text/html; charset=Shift_JIS""></head><body>日本語のHTML</body></html>"
+        Dim head As String = "From: a@example.com" & vbCrLf & "To: acc1@localhost" & vbCrLf & "Date: Thu, 01 Jan 2026 09:00:00 +0900" & vbCrLf
+        ' A uuencoded file of the bytes 00 01 7F 80 9F A0 C8 E9 FF.
+        Dim uu As String = head & "Subject: uu" & vbCrLf & vbCrLf & "begin 644 bin.dat" & vbCrLf & ")``%_@)^@R.G_" & vbCrLf & "`" & vbCrLf & "end" & vbCrLf
+        Dim html As String = head & "Subject: sjis" & vbCrLf & "MIME-Version: 1.0" & vbCrLf & "Content-Type: multipart/mixed; boundary=""b1""" & vbCrLf & vbCrLf &
+            "--b1" & vbCrLf & "Content-Type: text/html; charset=Shift_JIS" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf &
+            Convert.ToBase64String(Encoding.GetEncoding("Shift_JIS").GetBytes(sjisHtml)) & vbCrLf & "--b1--" & vbCrLf
+        RunUI(
+            Sub()
+                Dim main = StartMain()
+                NewAccount(main, "acc1")
+                PutMails(main, "\acc1\受信", uu, html)
+                WhenShown(Of frmAlertAttach)(
+                    Sub(f)
+                        f.chkShow.Checked = True
+                        f.btnYes.PerformClick()
+                    End Sub)
+                Click(Grid(main), Grid(main).Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("clmSubject").Value).Trim() = "uu").Index)
+                SelectAttach(main.lvwAttach, "bin.dat")
+                main.開くOToolStripMenuItem.PerformClick()
+                Shelled(1)
+                Click(Grid(main), Grid(main).Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("clmSubject").Value).Trim() = "sjis").Index)
+                SelectAttach(main.lvwAttach, "temp.html")
+                main.開くOToolStripMenuItem.PerformClick()
+                Shelled(2)
+                ' Forwarded, the part opens from the compose window's list.
+                main.tsbFW.PerformClick()
+                Pump()
+                SelectAttach(Opened().Single().lvwAttach, "temp.html")
+                Opened().Single().開くOToolStripMenuItem.PerformClick()
+                Shelled(3)
+                ' With no mail row selected the attachment menu opens nothing.
+                Grid(main).ClearSelection()
+                Pump()
+                WhenShown(Of frmEncodingA)(Sub(f) f.btnOpen.PerformClick())
+                main.エンコードを指定して開くEToolStripMenuItem2.PerformClick()
+                main.開くOToolStripMenuItem.PerformClick()
+                Pump()
+            End Sub)
+        Assert.Empty(Boxes)
+        Dim h = Shelled(3)
+        Assert.Equal(3, h.Length)
+        Assert.Equal(New Byte() {&H0, &H1, &H7F, &H80, &H9F, &HA0, &HC8, &HE9, &HFF}, File.ReadAllBytes(h(0)))
+        ' The HTML part is written back in the charset that its meta tag declares.
+        Assert.Equal(sjisHtml, File.ReadAllText(h(1), Encoding.GetEncoding("Shift_JIS")))
+        Assert.Equal(sjisHtml, File.ReadAllText(h(2), Encoding.GetEncoding("Shift_JIS")))
+    End Sub
+
     Private Shared Function Files(folder As String) As String()
         Return Directory.GetFiles(Path.Combine(Root, folder.TrimStart("\"c).Replace("\"c, "/"c))).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
     End Function

@@ -669,9 +669,9 @@ Partial Public Class frmMain
         Dim intURLStart As Integer = strTop.LastIndexOf("http://")
         Dim intsURLStart As Integer = strTop.LastIndexOf("https://")
         Dim intURL As Integer = 0
-        ' With neither scheme found, intURL is -1. Substring below then throws, and the catch
-        ' clears the URL.
-        If intURLStart > -1 Then
+        ' The nearer of the two schemes before the caret starts the URL. With neither found,
+        ' intURL is -1. Substring below then throws, and the catch clears the URL.
+        If intURLStart > intsURLStart Then
             intURL = intURLStart
         Else
             intURL = intsURLStart

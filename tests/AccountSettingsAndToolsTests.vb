@@ -417,7 +417,7 @@ Public Class AccountSettingsAndToolsTests
             Sub()
                 Dim main = StartMain()
                 NewAccount(main, "acc1")
-                PutMail("acc1", "Taro <taro@x.jp>", "Find me, then find again" & vbCrLf & "see http://example.com/a?b=1 now")
+                PutMail("acc1", "Taro <taro@x.jp>", "Find me, then find again" & vbCrLf & "see http://example.com/a?b=1 now" & vbCrLf & "and https://example.org/s later")
                 SelectNode(main, "\acc1\受信")
                 Dim txt = main.txtMain1
                 ' A right-click on the URL opens cmnText with ブラウザで開く (the real mouse); frmAlertB
@@ -431,6 +431,14 @@ Public Class AccountSettingsAndToolsTests
                                             f.btnYes.PerformClick()
                                         End Sub)
                 Dim item = main.cmnText.PointToScreen(New Drawing.Point(main.tsmURL.Bounds.X + 20, main.tsmURL.Bounds.Y + main.tsmURL.Height \ 2))
+                Xdo("mousemove " & item.X & " " & item.Y, "click 1")
+                Pump()
+                ' An https link after an http one opens from its own start.
+                p = txt.PointToScreen(txt.GetPositionFromCharIndex(txt.Text.IndexOf("example.org")))
+                Xdo("mousemove " & p.X + 2 & " " & p.Y + 4, "click 3")
+                WaitFor(Function() main.cmnText.Visible, 5)
+                WhenShown(Of frmAlertB)(Sub(f) f.btnYes.PerformClick())
+                item = main.cmnText.PointToScreen(New Drawing.Point(main.tsmURL.Bounds.X + 20, main.tsmURL.Bounds.Y + main.tsmURL.Height \ 2))
                 Xdo("mousemove " & item.X & " " & item.Y, "click 1")
                 Pump()
                 ' 文字列検索 (frmFind2): the first hit, then the next one; Ctrl+F opens it too.
@@ -478,7 +486,7 @@ Public Class AccountSettingsAndToolsTests
             End Sub)
         Assert.Empty(Boxes)
         Assert.Equal("http://example.com/a?b=1", url)
-        Assert.Equal({url}, Shelled())
+        Assert.Equal({url, "https://example.org/s"}, Shelled(2))
     End Sub
 
     <Fact>

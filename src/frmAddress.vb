@@ -459,7 +459,7 @@ CheckF:
                 Exit For
             End If
         Next
-        SelectedAddress(treGroup.SelectedNode.FullPath)
+        If treGroup.SelectedNode IsNot Nothing Then SelectedAddress(treGroup.SelectedNode.FullPath)
     End Sub
     ''' <summary>
     ''' Only visible selected rows are removed, so rows hidden by the current group survive.
@@ -483,8 +483,8 @@ CheckF:
     End Sub
     ''' <summary>
     ''' Opens a new mail window. Recipients are each visible selected row as "Name&lt;address&gt;,"
-    ''' and the text is joined with no separator. With no row selected, the group path plus "," is
-    ''' used instead.
+    ''' and the text is joined with no separator. With no row selected, the selected group's path plus
+    ''' "," is used instead.
     ''' </summary>
     Private Sub CreateNewMail()
         Dim frmMail As frmNewMail = New frmNewMail("", Nothing, PvAccount)
@@ -507,7 +507,7 @@ CheckF:
                 End If
             Next
             frmMail.txtAddress.Text = strAddress.ToString
-        Else
+        ElseIf treGroup.SelectedNode IsNot Nothing Then
             'Select from group folder
             frmMail.txtAddress.Text = treGroup.SelectedNode.FullPath.Replace("全てのアドレス\", "") & ","
         End If

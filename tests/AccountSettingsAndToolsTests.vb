@@ -104,6 +104,11 @@ Public Class AccountSettingsAndToolsTests
                 Pump()
                 Dim book = OpenForm(Of frmAddress)()
                 Dim root = book.treGroup.Nodes(0)
+                ' Opened with no contact and no group selected, 新規メール opens a mail with no address.
+                Assert.Null(book.treGroup.SelectedNode)
+                book.tsbNewmail.PerformClick()
+                Pump()
+                Assert.Equal("", OpenForm(Of frmNewMail)().txtAddress.Text)
                 ' Groups: two new ones, one renamed, moved up and down, one deleted.
                 book.treGroup.SelectedNode = root
                 book.新規フォルダNToolStripMenuItem.PerformClick()
@@ -129,6 +134,10 @@ Public Class AccountSettingsAndToolsTests
                     book.tsbAdd.PerformClick()
                     Pump()
                 Next
+                ' A right-click on the tree's empty space leaves no group selected.
+                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+                    book.treGroup, {New MouseEventArgs(MouseButtons.Right, 1, 5, book.treGroup.Height - 5, 0)})
+                Assert.Null(book.treGroup.SelectedNode)
                 book.dgvAddress.Rows(0).Selected = True
                 WhenShown(Of frmAddressEdit)(Sub(f)
                                                  f.txtMemo.Text = "友人"

@@ -37,10 +37,11 @@ Public Class frmSearch
         '処理-----------------------------------------------------------
 
         target.Text = nodP.Text
-        ' The first call has no parent copy, so the root goes in at top level and is never matched
-        ' against strPath.
+        ' The first call has no parent copy, so the root goes in at top level. It is selected
+        ' when the main window's root itself is the search path.
         If IsNothing(nodC) Then
             treFolders.Nodes.Add(target)
+            If target.FullPath = strPath Then treFolders.SelectedNode = target
         Else
             nodC.Nodes.Add(target)
 
@@ -175,8 +176,8 @@ Public Class frmSearch
         lngTotal = 0
         lngFind = 0
         arrList = New Collections.ArrayList
-        ' This needs a selected node. CopyTree selects one only when a copied non-root node's
-        ' FullPath equals strPath. Commas in the search text become <COMMA>, the same token that
+        ' This needs a selected node. CopyTree selects one only when a copied node's FullPath
+        ' equals strPath. Commas in the search text become <COMMA>, the same token that
         ' full-width commas in index lines are turned into before splitting.
         SearchMail(ROOTPATH & treFolders.SelectedNode.FullPath, CStr(txtSearch.Text.Replace(",", "<COMMA>").Replace("，", "<COMMA>")), intSearchType, booFolder, booSubject, booSender, booMain, booAttach, booUL, booWN)
         Dim frm2 As New frmSearch2(arrList)

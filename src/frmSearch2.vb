@@ -487,13 +487,13 @@ Public Class frmSearch2
                 sr = New System.IO.StreamReader(FolderName & "\" & "index.txt",
                                     System.Text.Encoding.GetEncoding("UTF-8"))
 
-                ' Only the bare file name is matched. For "C:\Mail\Inbox\123.txt", every index
-                ' line containing "123.txt" anywhere is dropped.
+                ' The bare file name is matched against field 4 (file name) of each index line.
+                ' For "C:\Mail\Inbox\123.txt", the line whose file name is "123.txt" is dropped.
                 BaseFileName = System.IO.Path.GetFileName(Buffer)
 
                 Do Until sr.Peek() < 0
                     Temp = sr.ReadLine()
-                    If Not Temp.IndexOf(BaseFileName) = -1 Then                       '2.部分一致がある
+                    If Temp.Split(",").Length > 4 AndAlso Temp.Split(",")(4) = BaseFileName Then    '2.ファイル名が一致する
                     Else
                         sb.Append(Temp & vbCrLf)
                     End If

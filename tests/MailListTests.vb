@@ -415,6 +415,9 @@ Public Class MailListTests
                 NewAccount(main, "acc1")
                 names = PutMails(main, "\acc1\受信", Mail("会議の案内", "alice@example.com", attach:="agenda.txt"),
                                  Mail("雑談", "bob@example.com"), Mail("Re: 会議", "carol@example.com"))
+                ' A mail whose file name holds that of the one deleted below.
+                File.WriteAllText(Path.Combine(Root, "acc1", "受信", "copy-" & names(0)), Mail("控え"), New UTF8Encoding(False))
+                PutMails(main, "\acc1\受信")
                 Dim bySubject = Search("会議", Function(f) f.chkSubject, Sub(f) Return)
                 main.tsbSearch.PerformClick()
                 ' From the account with all its folders; a reply takes the account's settings.
@@ -454,14 +457,14 @@ Public Class MailListTests
                 Assert.Equal({"雑談"}, bySender)
                 Assert.Equal({"会議の案内"}, byAttach)
                 ' After the results close, the list is read again without the deleted mail.
-                Assert.Equal(2, Grid(main).RowCount)
+                Assert.Equal(3, Grid(main).RowCount)
             End Sub)
         Assert.Equal({"メールを完全に削除しますか？"}, Boxes)
         Assert.Equal("agenda.txt", Path.GetFileName(attachOpened.Single()))
         Assert.Equal({"会議の案内|会議の案内", "転送|Fwd:会議の案内", "返信|Re:会議の案内", "返信|Re:雑談"}, windows.OrderBy(Function(s) s, StringComparer.Ordinal))
         Assert.Equal("会議の案内", prop)
         Assert.False(File.Exists(Path.Combine(Root, "acc1", "受信", names(0))))
-        Assert.Equal({names(1), names(2)}, Index("\acc1\受信").Select(Function(l) l(4)))
+        Assert.Equal({names(1), names(2), "copy-" & names(0)}, Index("\acc1\受信").Select(Function(l) l(4)))
     End Sub
 
     <Fact>

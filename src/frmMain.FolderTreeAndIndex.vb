@@ -453,6 +453,8 @@ Partial Public Class frmMain
                 End If
             Catch ex As Exception
                 MsgBox("メールの移動に失敗しました。" & vbCrLf & ex.Message)
+                ' A mail whose file was not moved keeps its line in the source index.
+                strFile += strTmp + vbCrLf
             End Try
         Next
 

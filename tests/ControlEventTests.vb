@@ -283,7 +283,19 @@ Public Class ControlEventTests
                 WaitFor(Function() Grid(main).Rows.Count = 0, 5)
                 Assert.Empty(IndexLines("acc1/受信"))
                 Assert.Equal("m1.txt", IndexLines("acc1/保存").Single().Split(","c)(4))
+                ' A mail whose file name is taken in the target stays listed in its folder.
+                AddMail("acc1/受信", "m2.txt", "same name")
+                AddMail("acc1/保存", "m2.txt", "already there", indexed:=False)
+                Open(main, "保存")
+                Open(main, "受信")
+                DragTo(Grid(main), Node(main, "acc1", "保存"),
+                       Sub() Raise(Grid(main), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X + 5, cell.Y + 5, 0)))
+                WaitFor(Function() Boxes.Count > 0, 5)
+                Pump()
+                Assert.Equal("m2.txt", IndexLines("acc1/受信").Single().Split(","c)(4))
+                Assert.Equal("m1.txt", IndexLines("acc1/保存").Single().Split(","c)(4))
             End Sub, 30)
+        Assert.StartsWith("メールの移動に失敗しました。", Boxes.Single())
     End Sub
 
     <Fact>

@@ -169,13 +169,18 @@ Public Class DecodeMultiLine : Implements IDisposable
             Dim chars() As Char = strEncoded.ToCharArray()
             Dim bytes() As Byte
             Try
-                ' Invalid base64 falls back to the raw ASCII bytes of the input. An unknown
-                ' charset name still throws from GetEncoding below.
+                ' Invalid base64 falls back to the raw ASCII bytes of the input.
                 bytes = Convert.FromBase64CharArray(chars, 0, chars.Length)
             Catch ex As Exception
                 bytes = System.Text.Encoding.ASCII.GetBytes(strEncoded)
             End Try
-            strReturn = System.Text.Encoding.GetEncoding(strCharset).GetString(bytes)
+            Try
+                strReturn = System.Text.Encoding.GetEncoding(strCharset).GetString(bytes)
+            Catch ex As Exception
+                ' An unknown charset name is shown and an empty string is returned, as in the
+                ' quoted-printable branch.
+                MsgBox("文字の変換に失敗しました。" & strCharset & vbCrLf & ex.Message)
+            End Try
         ElseIf strMIME.ToLower = "quoted-printable" Then
             'Decode the string with quoted-printable method.
             Dim pvEncoded As String = strEncoded

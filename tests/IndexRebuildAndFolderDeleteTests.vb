@@ -79,16 +79,21 @@ Public Class IndexRebuildAndFolderDeleteTests
                     "Subject: Re: =?UTF-8?Q?=E3=81=82_=E3=81=84?=" & vbCrLf & vbCrLf & "body" & vbCrLf, Encoding.ASCII)
                 File.WriteAllText(Path.Combine(inbox, "202601010900002.txt"), "From: Hanako =?UTF-8?B?" & b64("花") & "?= <h@x.jp>" & vbCrLf &
                     "Subject: Fw: =?UTF-8?B?" & b64("件名") & "?=" & vbCrLf & vbCrLf & "body" & vbCrLf, Encoding.ASCII)
+                ' A B word in a charset that the runtime does not know.
+                File.WriteAllText(Path.Combine(inbox, "202601010900003.txt"), "From: c@x.jp" & vbCrLf &
+                    "Subject: =?x-unknown?B?" & b64("謎") & "?=" & vbCrLf & vbCrLf & "body" & vbCrLf, Encoding.ASCII)
                 main.treFolders.SelectedNode = Node(main, "\acc1\受信")
                 Pump()
                 main.インデックスの再作成ToolStripMenuItem.PerformClick()
                 Pump()
             End Sub)
-        Assert.Empty(Boxes)
+        Assert.NotEmpty(Boxes)
+        Assert.All(Boxes, Sub(b) Assert.StartsWith("文字の変換に失敗しました。x-unknown", b))
         ' The space after the header's colon stays in front, as with a plain subject.
         Dim lines = File.ReadAllLines(Path.Combine(inbox, "index.txt"), Encoding.UTF8).Select(Function(l) l.Split(","c)).ToArray()
         Assert.Equal({" Re: あ い", "Taro 山 田 <taro@x.jp>"}, lines(0).Take(2))
         Assert.Equal({" Fw: 件名", "Hanako 花 <h@x.jp>"}, lines(1).Take(2))
+        Assert.Equal({"", "c@x.jp"}, lines(2).Take(2))
     End Sub
 
     <Fact>
